@@ -1,0 +1,54 @@
+Partial Class FRMDWQVDA
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents tlbDenascondiNonSelez As NTSBarMenuItem
+    Public WithEvents tlbImportaEsporta As NTSBarSubItem
+    Public WithEvents tlbEsportaPdf As NTSBarMenuItem
+    Public WithEvents tlbEsportaExcel As NTSBarMenuItem
+    Public WithEvents tlbEsportaExcel2007 As NTSBarMenuItem
+    Public WithEvents tlbEsportaRtf As NTSBarMenuItem
+    Public WithEvents tlbEsportaHtml As NTSBarMenuItem
+    Public WithEvents tlbEsportaText As NTSBarMenuItem
+    Public WithEvents SaveFileDialog1 As NTSSaveFileDialog
+    Public WithEvents tlbAdattaLarghezza As NTSBarMenuItem
+    Public WithEvents tlbDisattivaTotaliRiga As NTSBarMenuItem
+    Public WithEvents NtsTabPage6 As NTSTabPage
+    Public WithEvents pnTabpag6 As NTSPanel
+    Public WithEvents pnCruscottiDxDw As NTSPanel
+    Public WithEvents pnCruscottiSxDw As NTSPanel
+    Public WithEvents pnCruscottiDxUp As NTSPanel
+    Public WithEvents pnCruscottiSxUp As NTSPanel
+    Public WithEvents tlbImpostazioneCruscotti As NTSBarMenuItem
+    Public WithEvents lbCrusSxUp As NTSLabel
+    Public WithEvents lbCrusDxUp As NTSLabel
+    Public WithEvents ceCrusDxDw As NTSXXCrus
+    Public WithEvents lbCrusDxDw As NTSLabel
+    Public WithEvents ceCrusSxDw As NTSXXCrus
+    Public WithEvents lbCrusSxDw As NTSLabel
+    Public WithEvents ceCrusDxUp As NTSXXCrus
+    Public WithEvents ceCrusSxUp As NTSXXCrus
+    Public WithEvents pnCruscotti As NTSPanel
+    Public WithEvents dat_coddimd As NTSGridColumn
+    Public WithEvents per_fieldname As NTSGridColumn
+    Public WithEvents cli_fieldname As NTSGridColumn
+    Public WithEvents pro_fieldname As NTSGridColumn
+    Public WithEvents doc_fieldname As NTSGridColumn
+    Public WithEvents per_fieldnamd As NTSGridColumn
+    Public WithEvents cli_fieldnamd As NTSGridColumn
+    Public WithEvents pro_fieldnamd As NTSGridColumn
+    Public WithEvents doc_fieldnamd As NTSGridColumn
+    Public WithEvents NtsTabPage7 As NTSTabPage
+    Public WithEvents pnTabpag7 As NTSPanel
+    Public WithEvents lbChar As NTSLabel
+    Public WithEvents ceChar As NTSXXChar
+    Public WithEvents tlbOpzioniGrafico As NTSBarSubItem
+    Public WithEvents tlbTortaValore As NTSBarMenuItem
+    Public WithEvents tlbTortaPercentuale As NTSBarMenuItem
+    Public WithEvents tlbEtichetteNonSovrapposte As NTSBarMenuItem
+    Public WithEvents tlbDisabilitaEtichette As NTSBarMenuItem
+    Public WithEvents tlbSalvaStorico As NTSBarMenuItem
+    Public WithEvents tlbBarreManhattan As NTSBarMenuItem
+    Public WithEvents tlbDisattivaTotaliGeneraliGr As NTSBarMenuItem
+    Public WithEvents tlbCaricaDaStorico As NTSBarButtonItem
+    Public WithEvents tlbCopiaNegliAppunti As NTSBarMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class FRMDWQVDA_F
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents tlbDisattivaTotali As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbDisattivaTotaliColonna As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbOpzioniColori As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbInvertiRigCol As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbComprimi As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbEspandi As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbVisualizzaSQL As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbVisualizzaDettagli As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbGrafico As SytaVan.NTSBarSubItem
+    Public WithEvents tlbTipoGrafico As SytaVan.NTSBarSubItem
+    Public WithEvents tlbLegenda As SytaVan.NTSBarMenuItem
+    Public WithEvents tlb3D As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbBarre As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbLinee As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbStep As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbPila As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbTorta As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbOrdina As SytaVan.NTSBarSubItem
+    Public WithEvents tlbTotali As SytaVan.NTSBarSubItem
+    Public WithEvents tlbColori As SytaVan.NTSBarSubItem
+    Public WithEvents col As SytaVan.NTSGridColumn
+    Public WithEvents tlbImpostazioni As SytaVan.NTSBarSubItem
+    Public WithEvents tlbResettaImpostazioni As SytaVan.NTSBarButtonItem
+    Public WithEvents lbXx_statistica As SytaVan.NTSLabel
+    Public WithEvents cePivt As SytaVan.NTSXXPIVT
+    Public WithEvents cc_progr As SytaVan.NTSGridColumn
+    Public WithEvents cc_alias1 As SytaVan.NTSGridColumn
+    Public WithEvents cc_alias2 As SytaVan.NTSGridColumn
+    Public WithEvents cc_tipoop As SytaVan.NTSGridColumn
+    Public WithEvents cc_perc As SytaVan.NTSGridColumn
+    Public WithEvents cc_suisubt As SytaVan.NTSGridColumn
+    Public WithEvents xx_tipocalcolo As SytaVan.NTSGridColumn
+    Public WithEvents cc_alias As SytaVan.NTSGridColumn
+    Public WithEvents cc_formula As SytaVan.NTSGridColumn
+    Public WithEvents cc_tipo As SytaVan.NTSGridColumn
+    Public WithEvents cc_ndec As SytaVan.NTSGridColumn
+    Public WithEvents xx_datnascondi As SytaVan.NTSGridColumn
+    Public WithEvents xx_pernascondi As SytaVan.NTSGridColumn
+    Public WithEvents xx_clinascondi As SytaVan.NTSGridColumn
+    Public WithEvents xx_pronascondi As SytaVan.NTSGridColumn
+    Public WithEvents xx_docnascondi As SytaVan.NTSGridColumn
+    Public WithEvents tlbApplicaImpostazioni As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbNascondiNonSelez As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbDenascondiNonSelez As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbImportaEsporta As SytaVan.NTSBarSubItem
+    Public WithEvents tlbEsportaPdf As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbEsportaExcel As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbEsportaExcel2007 As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbEsportaRtf As SytaVan.NTSBarMenuItem
+End Class
