@@ -266,7 +266,7 @@ Partial Public Class FRMDWQVDA
                             Case "E"
                                 ' A value ending in two spaces has its last character replaced
                                 ' with ".".
-                                If Right(strCampione, 2) = "  " Then
+                                If Strings.Right(strCampione, 2) = "  " Then
                                     strCampione = Mid(strCampione, 1, Len(strCampione) - 1) & "."
                                 End If
                                 If Trim(strCampione) <> "***" Then
@@ -274,7 +274,7 @@ Partial Public Class FRMDWQVDA
                                     ' gives pos 3, which yields "AB". When there is no " - ", pos
                                     ' is 0 and the filter value is empty.
                                     pos = InStr(1, Trim(strCampione), " - ")
-                                    strValueForLike = Trim(Left(strCampione, pos))
+                                    strValueForLike = Trim(Strings.Left(strCampione, pos))
 
                                     condizione1 &= oCleQvda.SFilter(NTSCStr(.Item("tb_fieldname")), Trim(strValueForLike), NTSCStr(oCleQvda.strTipo))
                                 Else
@@ -283,7 +283,7 @@ Partial Public Class FRMDWQVDA
                             Case "F", " "
                                 ' Two leading spaces cause the first character to be replaced with
                                 ' ".", so Trim keeps the code's length.
-                                If Left(strCampione, 2) = "  " Then strCampione = "." & Mid(strCampione, 2)
+                                If Strings.Left(strCampione, 2) = "  " Then strCampione = "." & Mid(strCampione, 2)
                                 lunghezza = Len(Trim(strCampione))
                                 ' Scans backwards for the last " - ". For "Desc - 123", the scan
                                 ' stops at 7, the space after "-", which yields the code "123".
@@ -299,13 +299,13 @@ Partial Public Class FRMDWQVDA
                                     lunghezza -= 1
                                 End While
                                 pos = lunghezza
-                                strCodice = Right(strCampione, Len(strCampione) - pos)
+                                strCodice = Strings.Right(strCampione, Len(strCampione) - pos)
                                 If Trim(strCodice) <> "***" Then
                                     If NTSCStr(cePivt.dsDoubleClick.Tables("TABELLA").Rows(i).Item("alias")) = "ID_documento" Then
                                         ' Document codes are laid out by position: character 1 is
                                         ' tipork, 2 to 5 is anno, 6 is serie, and 7 to 15 is
                                         ' numdoc.
-                                        condizione1 += oCleQvda.SFilter("dw_tipork", Left(strCodice, 1), NTSCStr(oCleQvda.strTipo)) & _
+                                        condizione1 += oCleQvda.SFilter("dw_tipork", Strings.Left(strCodice, 1), NTSCStr(oCleQvda.strTipo)) & _
                                             oCleQvda.SFilter("dw_anno", Mid(strCodice, 2, 4), NTSCStr(oCleQvda.strTipo)) & _
                                             oCleQvda.SFilter("dw_serie", Mid(strCodice, 6, 1), NTSCStr(oCleQvda.strTipo)) & _
                                             oCleQvda.SFilter("dw_numdoc", Mid(strCodice, 7, 9), NTSCStr(oCleQvda.strTipo))
@@ -313,7 +313,7 @@ Partial Public Class FRMDWQVDA
                                         ' "0    0" is an order reference with no order, so no
                                         ' condition is added for it.
                                         If Trim(strCodice) <> "0    0" Then
-                                            condizione1 += oCleQvda.SFilter("dw_tipork", Left(strCodice, 1), NTSCStr(oCleQvda.strTipo)) & _
+                                            condizione1 += oCleQvda.SFilter("dw_tipork", Strings.Left(strCodice, 1), NTSCStr(oCleQvda.strTipo)) & _
                                                 oCleQvda.SFilter("dw_anno", Mid(strCodice, 2, 4), NTSCStr(oCleQvda.strTipo)) & _
                                                 oCleQvda.SFilter("dw_serie", Mid(strCodice, 6, 1), NTSCStr(oCleQvda.strTipo)) & _
                                                 oCleQvda.SFilter("dw_numdoc", Mid(strCodice, 7, 9), NTSCStr(oCleQvda.strTipo))
@@ -343,10 +343,10 @@ Partial Public Class FRMDWQVDA
             ' anything after it are dropped. For example, "SELECT a FROM t WHERE x=1 GROUP BY a"
             ' becomes "SELECT a FROM t WHERE x=1 " followed by the conditions. Both keywords must
             ' be present in strSQLV as rebuilt by CreaQueryCellDblClick.
-            strAnno = Right(oCleQvda.strSQLV, Len(oCleQvda.strSQLV) - (inizio - 1))
+            strAnno = Strings.Right(oCleQvda.strSQLV, Len(oCleQvda.strSQLV) - (inizio - 1))
             Fine = InStr(1, strAnno, "GROUP" + " " + "BY")
-            strSelectOrderBy = Left(strAnno, Fine - 1)
-            oCleQvda.strSQLV = Left(oCleQvda.strSQLV, inizio - 1) + strSelectOrderBy + condizione1
+            strSelectOrderBy = Strings.Left(strAnno, Fine - 1)
+            oCleQvda.strSQLV = Strings.Left(oCleQvda.strSQLV, inizio - 1) + strSelectOrderBy + condizione1
             'In modo da visualizzare solo il dettaglio dei dati caricati nel pivot controllo che se il campo su cui ho fatto il doppio click
             'è una lookup (nella query ha il suo valore descrittivo, quindi in realtà il valore presente nella cella) è aggiunto automaticamente
             'la condizione sul valore codice e non su quello descrittivo

@@ -247,7 +247,7 @@ Partial Public Class FRMDWQVDA
         ' early returns and exceptions.
         oCleQvda.bInCaricamentoStorico = True
         If oCleQvda.CheckDWE = False Then Return False
-        If Not Apri() Then Return False
+        If Not Apri(False, False) Then Return False
         Return True
       Catch ex As Exception
         Dim mess As String = CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)

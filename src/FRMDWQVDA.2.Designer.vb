@@ -9,7 +9,6 @@ Partial Class FRMDWQVDA
     Public WithEvents tlbEsportaRtf As NTSBarMenuItem
     Public WithEvents tlbEsportaHtml As NTSBarMenuItem
     Public WithEvents tlbEsportaText As NTSBarMenuItem
-    Public WithEvents SaveFileDialog1 As NTSSaveFileDialog
     Public WithEvents tlbAdattaLarghezza As NTSBarMenuItem
     Public WithEvents tlbDisattivaTotaliRiga As NTSBarMenuItem
     Public WithEvents NtsTabPage6 As NTSTabPage

@@ -10,22 +10,22 @@ Imports DevExpress.Utils
 Partial Class FRMDWQVDA
     Inherits SytaVan.FRM__CHIL
 
-    Public WithEvents tlbEscludiMovZero As SOLNONEXBarMenuItem
-    Public WithEvents tlbUnisciRighe As SOLNONEXBarMenuItem
-    Public WithEvents tlbFontCruscotti As SOLNONEXBarSubItem
-    Public WithEvents tlbCinque As SOLNONEXBarMenuItem
-    Public WithEvents tlbSei As SOLNONEXBarMenuItem
-    Public WithEvents tlbSette As SOLNONEXBarMenuItem
-    Public WithEvents tlbOtto As SOLNONEXBarMenuItem
-    Public WithEvents tlbNove As SOLNONEXBarMenuItem
-    Public WithEvents tlbDefault As SOLNONEXBarMenuItem
-    Public WithEvents tlbVistaEstesa As SOLNONEXBarMenuItem
-    Public WithEvents pnDescr As SOLNONEXPanel
-    Public WithEvents fi_val1 As SOLNONEXGridColumn
-    Public WithEvents fi_val2 As SOLNONEXGridColumn
-    Public WithEvents tlbLimitazioni As SOLNONEXBarMenuItem
-    Public WithEvents tlbSchedula As SOLNONEXBarMenuItem
-    Public WithEvents tlbEsportaListsel As SOLNONEXBarMenuItem
-    Public WithEvents tlbEsportaListsar As SOLNONEXBarMenuItem
-    Public WithEvents tlbFissaDimensioniRighePivot As SOLNONEXBarMenuItem
+    Public WithEvents tlbEscludiMovZero As NTSBarMenuItem
+    Public WithEvents tlbUnisciRighe As NTSBarMenuItem
+    Public WithEvents tlbFontCruscotti As NTSBarSubItem
+    Public WithEvents tlbCinque As NTSBarMenuItem
+    Public WithEvents tlbSei As NTSBarMenuItem
+    Public WithEvents tlbSette As NTSBarMenuItem
+    Public WithEvents tlbOtto As NTSBarMenuItem
+    Public WithEvents tlbNove As NTSBarMenuItem
+    Public WithEvents tlbDefault As NTSBarMenuItem
+    Public WithEvents tlbVistaEstesa As NTSBarMenuItem
+    Public WithEvents pnDescr As NTSPanel
+    Public WithEvents fi_val1 As NTSGridColumn
+    Public WithEvents fi_val2 As NTSGridColumn
+    Public WithEvents tlbLimitazioni As NTSBarMenuItem
+    Public WithEvents tlbSchedula As NTSBarMenuItem
+    Public WithEvents tlbEsportaListsel As NTSBarMenuItem
+    Public WithEvents tlbEsportaListsar As NTSBarMenuItem
+    Public WithEvents tlbFissaDimensioniRighePivot As NTSBarMenuItem
 End Class

@@ -22,7 +22,7 @@ Partial Public Class FRMDWQVDA
 
         strErrore = ""
         TmpObj = Nothing
-        If Not CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNDWQVDA", "BEDWQVDA", TmpObj, strErrore, False, "", "") Then
+        If Not CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNDWQVDA", "BEDWQVDA", TmpObj, strErrore, False, "", "") Then
             oApp.MsgBoxErr(oApp.Tr(Me, 128550728307822408, "ERRORE in fase di creazione Entity:" & vbCrLf) & strErrore)
             Return False
         End If
@@ -39,7 +39,7 @@ Partial Public Class FRMDWQVDA
         Return True
     End Function
 
-    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As SOLNONEXEventArgs)
+    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As NTSEventArgs)
         If Not IsMyThrowRemoteEvent() Then Return
         MyBase.GestisciEventiEntity(sender, e)
 

@@ -131,7 +131,7 @@ Partial Public Class FRMDWQVDA
         ' The parameter has the form "APRI;code;field", for example "APRI;12;total". When a field
         ' is given, ActivatedFirst reads that pivot cell and closes the form, so the form is
         ' minimised here to avoid a visible flash.
-        If Left(oCallParams.strParam, 5) = "APRI;" Then
+        If Strings.Left(oCallParams.strParam, 5) = "APRI;" Then
           Dim args() As String = oCallParams.strParam.Split(CChar(";"))
           If args.Length > 1 Then
             If args(1) <> "" Then
@@ -209,7 +209,7 @@ Partial Public Class FRMDWQVDA
       End If
 
       If oCallParams IsNot Nothing Then
-        If Left(oCallParams.strParam, 5) = "APRI;" Then
+        If Strings.Left(oCallParams.strParam, 5) = "APRI;" Then
           args = oCallParams.strParam.Split(CChar(";"))
           If args.Length > 1 Then
             If args(1) <> "" Then
