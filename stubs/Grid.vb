@@ -128,7 +128,7 @@ Namespace DevExpress.XtraGrid
             ' that does not fit the field is reported, and the cell stays in edit.
             e.ThrowException = False
             If (e.Context And DataGridViewDataErrorContexts.Parsing) <> 0 Then
-                MessageBox.Show(e.Exception.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                SytaVan.CLE__APP.Mostra(e.Exception.Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 e.Cancel = True
             End If
         End Sub
@@ -1198,7 +1198,7 @@ Namespace SytaVan
     ''' The host's grid view: rows are edited in place and saved one at a time. Leaving a changed row raises
     ''' NTSBeforeRowUpdate (Allow = False keeps the row focused with its changes pending).
     ''' </summary>
-    Public Class NTSGridView
+    Partial Public Class NTSGridView
         Inherits GridView
 
         Private m_bColumnSortFilter As Boolean
@@ -1246,7 +1246,7 @@ Namespace SytaVan
             If Not CheckRequired() Then Return DialogResult.Cancel
             Dim ret As DialogResult = DialogResult.Yes
             If bAsk Then
-                ret = MessageBox.Show("Salvare le modifiche alla riga corrente?", m_strNome, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                ret = CLE__APP.Mostra("Salvare le modifiche alla riga corrente?", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If ret = DialogResult.Cancel Then Return ret
             End If
             EndRowEdit(bs)
@@ -1257,7 +1257,7 @@ Namespace SytaVan
         ''' <summary>Deletes the current row from the BindingSource (after asking, when bAsk). False when nothing was deleted.</summary>
         Public Overridable Function NTSDeleteRigaCorrente(ByVal bs As BindingSource, ByVal bAsk As Boolean, Optional ByVal oParam As Object = Nothing) As Boolean
             If Not NTSAllowDelete OrElse bs Is Nothing OrElse bs.Current Is Nothing Then Return False
-            If bAsk AndAlso MessageBox.Show("Eliminare la riga corrente?", m_strNome, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return False
+            If bAsk AndAlso CLE__APP.Mostra("Eliminare la riga corrente?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return False
             CancelCellEdit()
             m_bRowDirty = False
             bs.RemoveCurrent()
@@ -1268,7 +1268,7 @@ Namespace SytaVan
 
         ''' <summary>Drops the pending changes of the current row (after asking, when bAsk) before the caller restores it.</summary>
         Public Overridable Function NTSRipristinaRigaCorrenteBefore(ByVal bs As BindingSource, ByVal bAsk As Boolean) As Boolean
-            If bAsk AndAlso MessageBox.Show("Annullare le modifiche alla riga corrente?", m_strNome, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return False
+            If bAsk AndAlso CLE__APP.Mostra("Annullare le modifiche alla riga corrente?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return False
             CancelCellEdit()
             If bs IsNot Nothing Then bs.CancelEdit()
             m_bRowDirty = False
@@ -1310,18 +1310,6 @@ Namespace SytaVan
             dgv.CurrentCell = dgv.Rows(0).Cells(0)
         End Sub
 
-        Public Sub NTSExportXLS(ByVal strFileName As String, ByVal bOpen As Boolean)
-            Throw New NotImplementedException("NTSGridView.NTSExportXLS: export comes with the [Output] issue")
-        End Sub
-
-        Public Sub NTSExportRTF(ByVal strFileName As String, ByVal bOpen As Boolean)
-            Throw New NotImplementedException("NTSGridView.NTSExportRTF: export comes with the [Output] issue")
-        End Sub
-
-        Public Sub NTSPrintPreview()
-            Throw New NotImplementedException("NTSGridView.NTSPrintPreview: printing comes with the [Output] issue")
-        End Sub
-
         Protected Overrides Function CanEditRow(ByVal bNewRow As Boolean) As Boolean
             Return Enabled AndAlso If(bNewRow, NTSAllowInsert, NTSAllowUpdate)
         End Function
@@ -1354,7 +1342,7 @@ Namespace SytaVan
                 If ntsCol Is Nothing OrElse Not ntsCol.Required OrElse Not drv.Row.Table.Columns.Contains(col.FieldName) Then Continue For
                 Dim value As Object = drv(col.FieldName)
                 If IsDBNull(value) OrElse value Is Nothing OrElse value.ToString.Trim = "" Then
-                    MessageBox.Show("Il campo '" & ntsCol.Description & "' è obbligatorio.", m_strNome, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    CLE__APP.Mostra("Il campo '" & ntsCol.Description & "' è obbligatorio.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     If col.Visible Then FocusedColumn = col
                     Return False
                 End If

@@ -100,6 +100,12 @@ Namespace SytaVan
             Return strTesto
         End Function
 
+        ''' <summary>A message box of the host (the controls' own questions come here too).</summary>
+        Public Shared Function Mostra(ByVal strTesto As String, ByVal bottoni As MessageBoxButtons, ByVal icona As MessageBoxIcon) As DialogResult
+            If Corrente Is Nothing Then Return MessageBox.Show(strTesto, "", bottoni, icona)
+            Return Corrente.Chiedi(strTesto, bottoni, icona, MessageBoxDefaultButton.Button1)
+        End Function
+
         Protected Overridable Function Chiedi(ByVal strTesto As String, ByVal bottoni As MessageBoxButtons, ByVal icona As MessageBoxIcon, ByVal def As MessageBoxDefaultButton) As DialogResult
             If Risposta IsNot Nothing Then Return Risposta(strTesto, bottoni)
             If Batch Then
@@ -468,7 +474,7 @@ Namespace SytaVan
             Catch
             End Try
             If bMostra Then
-                If CLE__APP.Corrente IsNot Nothing Then CLE__APP.Corrente.MsgBoxErr(strTesto) Else MessageBox.Show(strTesto)
+                CLE__APP.Mostra(strTesto, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             Return strTesto
         End Function

@@ -79,4 +79,18 @@ Namespace SytaVan
         End Sub
     End Class
 
+    Partial Public Class NTSGridView
+        Public Sub NTSExportXLS(ByVal strFileName As String, ByVal bOpen As Boolean)
+            Throw New NotImplementedException("NTSGridView.NTSExportXLS: export comes with the [Output] issue")
+        End Sub
+
+        Public Sub NTSExportRTF(ByVal strFileName As String, ByVal bOpen As Boolean)
+            Throw New NotImplementedException("NTSGridView.NTSExportRTF: export comes with the [Output] issue")
+        End Sub
+
+        Public Sub NTSPrintPreview()
+            Throw New NotImplementedException("NTSGridView.NTSPrintPreview: printing comes with the [Output] issue")
+        End Sub
+    End Class
+
 End Namespace

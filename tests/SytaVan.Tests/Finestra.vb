@@ -9,15 +9,38 @@ Imports System.Threading
 Public Class Finestra
     Public Shared ReadOnly Messaggi As New List(Of String)
     Public Shared ReadOnly Risposte As New Queue(Of DialogResult)
+    Private Shared ReadOnly Dialoghi As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+
+    ''' <summary>The next form of type T that is shown modally is handed to azione (which closes it, e.g. through its Ok button).</summary>
+    Public Shared Sub AlDialogo(Of T As Form)(ByVal azione As Action(Of T))
+        Dialoghi.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) azione(CType(f, T))))
+    End Sub
+
+    Private Shared Sub GuardaDialoghi(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse Not f.Modal Then Continue For
+            Dim i As Integer = Dialoghi.FindIndex(Function(d) d.Key Is f.GetType())
+            If i < 0 Then Continue For
+            Dim azione As Action(Of Form) = Dialoghi(i).Value
+            Dialoghi.RemoveAt(i)
+            azione(f)
+            Return
+        Next
+    End Sub
 
     Public Shared Sub Esegui(ByVal azione As Action)
         Dim errore As Exception = Nothing
         Dim t As New Thread(Sub()
+                                Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+                                AddHandler timer.Tick, AddressOf GuardaDialoghi
+                                timer.Start()
                                 Try
                                     azione()
                                 Catch ex As Exception
                                     errore = ex
                                 Finally
+                                    timer.Dispose()
+                                    Dialoghi.Clear()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                         f.Dispose()
                                     Next
@@ -29,8 +52,9 @@ Public Class Finestra
         If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
     End Sub
 
-    ''' <summary>Opens FRMDWQVDA through the start's path, shown and idle.</summary>
+    ''' <summary>Opens FRMDWQVDA through the start's path, shown and idle, on the shipped data.</summary>
     Public Shared Function Apri(ParamArray args() As String) As FRMDWQVDA
+        RicaricaDb()
         Messaggi.Clear()
         Risposte.Clear()
         CLE__APP.Risposta = Function(testo, bottoni)
@@ -44,6 +68,16 @@ Public Class Finestra
         Application.DoEvents()
         Return frm
     End Function
+
+    ''' <summary>Loads the shipped schema and seed again, so that each test starts from the same data.</summary>
+    Public Shared Sub RicaricaDb()
+        Using cn As New Npgsql.NpgsqlConnection(New CLE__APP().Db.Connessione)
+            cn.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DWQVDA.sql")), cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
 
     ''' <summary>The captions of every tool strip item of the form, menus included.</summary>
     Public Shared Function VociToolbar(ByVal ctl As Control) As List(Of String)
