@@ -361,70 +361,12 @@ Partial Public Class CLEDWQVDA
         End Get
     End Property
 
-    Public Overridable ReadOnly Property DwselvisRecordIsChanged As Boolean
-        Get
-            Return dsDwselvisShared.HasChanges
-        End Get
-    End Property
-
     ''' <summary>The options of FRMDWALIM (tb_solofsel, tb_multid, notes, extra condition) were edited.</summary>
     Public Overridable ReadOnly Property AlimRecordIsChanged As Boolean
         Get
             Return bAlimHasChanges
         End Get
     End Property
-
-    ''' <summary>Facts/dimensions not chosen are marked hidden (xx_*nascondi) in the views.</summary>
-    Public Overridable Sub NascondiNonSelez()
-        ImpostaNascondi(True)
-    End Sub
-
-    ''' <summary>No fact/dimension is marked hidden any more.</summary>
-    Public Overridable Sub DenascondiNonSelez()
-        ImpostaNascondi(False)
-    End Sub
-
-    Protected Overridable Sub ImpostaNascondi(ByVal bNascondi As Boolean)
-        Try
-            For i As Integer = 0 To PREFISSI.Length - 1
-                Dim p As String = PREFISSI(i)
-                For Each drV As DataRow In DsVista(i).Tables("TABDIME").Rows
-                    If drV.RowState = DataRowState.Deleted Then Continue For
-                    Dim strVal As String = IIf(bNascondi AndAlso CLN__STD.NTSCStr(drV("xx_" & p & "selez")) <> "S", "S", "N").ToString
-                    If CLN__STD.NTSCStr(drV("xx_" & p & "nascondi")) <> strVal Then drV("xx_" & p & "nascondi") = strVal
-                Next
-            Next
-            SincronizzaTabdime()
-        Catch ex As Exception
-            GestErrore(ex)
-        End Try
-    End Sub
-
-    ''' <summary>The views leave out the facts/dimensions marked hidden (the window reloads them after this).</summary>
-    Public Overridable Sub ApplicaImpostazioniVisFactDim()
-        Try
-            SincronizzaTabdime()
-            bApplicaVisFactDim = True
-        Catch ex As Exception
-            GestErrore(ex)
-        End Try
-    End Sub
-
-    ''' <summary>The hide settings are removed: every fact/dimension shows again (the window reloads the views).</summary>
-    Public Overridable Sub ResettaImpostazioniVisFactDim()
-        Try
-            SincronizzaTabdime()
-            bApplicaVisFactDim = False
-            For Each dr As DataRow In dsTabdimeShared.Tables("TABDIME").Rows
-                If dr.RowState <> DataRowState.Deleted Then CopiaSeDiverso(dr, "xx_nascondi", "N")
-            Next
-            For Each dr As DataRow In dsDwselvisShared.Tables("DWSELVIS").Rows
-                If dr.RowState <> DataRowState.Deleted Then dr.Delete()
-            Next
-        Catch ex As Exception
-            GestErrore(ex)
-        End Try
-    End Sub
 
     ''' <summary>Highest order given to a chosen dimension (the next one chosen gets the one after).</summary>
     Public Overridable Sub SetMaxlOrder()
@@ -567,12 +509,5 @@ Partial Public Class CLEDWQVDA
         End Try
     End Function
 #End Region
-
-    ''' <summary>Customisation hooks: nothing to do in the standard module.</summary>
-    Public Overridable Sub ApplicaImpostazioni_Pers()
-    End Sub
-
-    Public Overridable Sub ResettaImpostazioni_Pers()
-    End Sub
 
 End Class

@@ -680,51 +680,6 @@ Partial Public Class CLEDWQVDA
         Return False
     End Function
 
-    Public Overridable Function GetLimitazioni(ByVal nProgr As Integer, ByRef ds As DataSet) As Boolean
-        Try
-            Dim strSQL As String = "SELECT * FROM dwescl WHERE codditt = @p0"
-            If nProgr <> -1 Then strSQL &= " AND dw_progr = @p1"
-            oCldQvda.Leggi(dsDwesclShared.Tables("DWESCL"), strSQL & " ORDER BY dw_progr", strDittaCorrente, nProgr)
-            ds = dsDwesclShared
-            Return True
-        Catch ex As Exception
-            GestErrore(ex)
-            Return False
-        End Try
-    End Function
-
-    ''' <summary>Writes the limitations of dsDwesclShared (the rows of the company are replaced).</summary>
-    Public Overridable Function SalvaLimitazioni() As Boolean
-        Try
-            Dim dt As DataTable = dsDwesclShared.Tables("DWESCL")
-            Dim nProgr As Integer = 0
-            For Each dr As DataRow In dt.Rows
-                If dr.RowState <> DataRowState.Deleted Then nProgr = Math.Max(nProgr, CLN__STD.NTSCInt(dr("dw_progr")))
-            Next
-            For Each dr As DataRow In dt.Select("", "", DataViewRowState.CurrentRows)
-                If CLN__STD.NTSCStr(dr("dw_opnome")).Trim = "" And CLN__STD.NTSCStr(dr("dw_ruolo")).Trim = "" Then
-                    'una riga senza operatore ne' ruolo non limita nessuno
-                    dr.Delete()
-                    Continue For
-                End If
-                If CLN__STD.NTSCInt(dr("dw_progr")) = 0 Then
-                    nProgr += 1
-                    dr("dw_progr") = nProgr
-                End If
-                If CLN__STD.NTSCStr(dr("dw_escludi")) <> "S" Then dr("dw_escludi") = "N"
-            Next
-            Dim lista As New List(Of CLDDWQVDAComando)
-            lista.Add(New CLDDWQVDAComando("DELETE FROM dwescl WHERE codditt = @p0", strDittaCorrente))
-            oCldQvda.AggiungiInsert(lista, "dwescl", dt, New Dictionary(Of String, Object) From {{"codditt", strDittaCorrente}})
-            oCldQvda.EseguiTransazione(lista)
-            dt.AcceptChanges()
-            Return True
-        Catch ex As Exception
-            GestErrore(ex)
-            Return False
-        End Try
-    End Function
-
     ''' <summary>Statistic strCoddwim (TABDWIM) of the company into dsTabdwimShared.</summary>
     Public Overridable Sub GetTabdwim(ByVal strCoddwim As String, ByRef ds As DataSet)
         Try
