@@ -370,8 +370,9 @@ Namespace SytaVan
             Return True
         End Function
 
-        Public Overridable Sub GctlSetVisEnab(ByVal ctl As Object, ByVal bEnabled As Boolean)
-            ctl.Enabled = bEnabled
+        ''' <summary>Gives the control back the state the rules allow: with no rules, enabled.</summary>
+        Public Overridable Sub GctlSetVisEnab(ByVal ctl As Object, ByVal bSoloRegole As Boolean)
+            ctl.Enabled = True
         End Sub
 
         ''' <summary>Ends the edit of the control that has the focus, so its value reaches its binding.</summary>

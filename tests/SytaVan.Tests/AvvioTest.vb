@@ -4,6 +4,8 @@ Public Class AvvioTest
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
                             Assert.True(frm.Visible)
+                            Assert.True(frm.tlbNuovo.Enabled)
+                            Assert.True(frm.tlbApri.Enabled)
                             Dim voci As List(Of String) = Finestra.VociToolbar(frm)
                             Assert.Contains("Nuovo", voci)
                             Assert.Contains("Apri", voci)
