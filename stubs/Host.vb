@@ -370,8 +370,9 @@ Namespace SytaVan
             Return True
         End Function
 
-        ''' <summary>Gives the control back the state the rules allow: with no rules, enabled.</summary>
+        ''' <summary>Gives the control back the state the rules allow: with no rules, visible and enabled.</summary>
         Public Overridable Sub GctlSetVisEnab(ByVal ctl As Object, ByVal bSoloRegole As Boolean)
+            ctl.Visible = True
             ctl.Enabled = True
         End Sub
 
