@@ -465,8 +465,9 @@ Namespace SytaVan
             End Try
         End Sub
 
+        ''' <summary>The member's column of the row; a member the source lacks shows the first column, as no member does.</summary>
         Private Shared Function Campo(ByVal drv As DataRowView, ByVal strMember As String) As Object
-            If strMember = "" Then Return drv(0)
+            If strMember = "" OrElse Not drv.DataView.Table.Columns.Contains(strMember) Then Return drv(0)
             Return drv(strMember)
         End Function
 
