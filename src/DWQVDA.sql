@@ -8,12 +8,12 @@
 --   DWSELVIS (facts/dimensions hidden in the grids), DWIMSTO (history snapshots).
 -- DWESCL: users/roles without the extended view.
 -- Data warehouse: DWMOVI (document lines) and the look-ups its dimensions read: ANAGRA, ARTICO, TABZONE, TABGMER,
---   TABAEXT; and the look-ups of the detail window: TABANAZ, TABCAUC, PRINOT.
+--   TABAEXT; and the look-ups of the detail window: TABANAZ, TABCAUC, PRINOT, TESTDOC.
 
 BEGIN;
 
 DROP TABLE IF EXISTS dwimsto, dwselvis, dwcrus, dwlayoute, dwcamcal, dwfilt, dwimdim, tabdwim, tabdime, tabscen,
-    dwescl, dwmovi, anagra, artico, tabzone, tabgmer, tabaext, tabanaz, tabcauc, prinot CASCADE;
+    dwescl, dwmovi, anagra, artico, tabzone, tabgmer, tabaext, tabanaz, tabcauc, prinot, testdoc CASCADE;
 
 -- Scenarios. tb_sqlfrom is the FROM clause of the fact query (the fact table and the joins to its look-ups),
 -- tb_sqlwhere a condition always applied. tb_attivo 'N': the scenario cannot be chosen.
@@ -264,6 +264,17 @@ CREATE TABLE prinot (
     PRIMARY KEY (codditt, pn_datreg, pn_numreg, pn_riga)
 );
 
+-- Document headers, read by the detail window: td_retail 'S' a retail (point of sale) document.
+CREATE TABLE testdoc (
+    codditt   varchar(12) NOT NULL,
+    td_tipork char(1) NOT NULL,
+    td_anno   integer NOT NULL,
+    td_serie  char(1) NOT NULL DEFAULT ' ',
+    td_numdoc integer NOT NULL,
+    td_retail char(1) NOT NULL DEFAULT 'N',
+    PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numdoc)
+);
+
 -- ===================================================================================================== seed
 
 INSERT INTO tabscen VALUES
@@ -374,15 +385,22 @@ INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_codcaus, pn_conto
 SELECT 'PROVA', dw_datdoc, dw_numdoc, 1, 1, dw_conto, dw_anno, dw_serie, dw_numdoc, sum(dw_valore)
 FROM dwmovi WHERE dw_tipork = 'A' AND dw_riga = 1 GROUP BY dw_datdoc, dw_numdoc, dw_conto, dw_anno, dw_serie;
 
--- A standard statistic of scenario 1 and one of the user in scenario 9.
+-- Every document of the lines; the delivery notes numbered by 5 come from the point of sale.
+INSERT INTO testdoc (codditt, td_tipork, td_anno, td_serie, td_numdoc, td_retail)
+SELECT DISTINCT codditt, dw_tipork, dw_anno, dw_serie, dw_numdoc, CASE WHEN dw_tipork = 'B' AND dw_numdoc % 5 = 0 THEN 'S' ELSE 'N' END
+FROM dwmovi;
+
+-- A standard statistic of scenario 1 and two of the user in scenario 9.
 INSERT INTO tabdwim VALUES
  ('PROVA', 1, 'Ordinato per cliente e mese', 1, 'N', 'N', 'Statistica standard', ''),
- ('PROVA', 1001, 'Fatturato per zona e gruppo', 9, 'N', 'N', '', '');
+ ('PROVA', 1001, 'Fatturato per zona e gruppo', 9, 'N', 'N', '', ''),
+ ('PROVA', 1002, 'Costo e margine per articolo', 9, 'N', 'N', 'Confronto dei costi', '');
 INSERT INTO dwimdim VALUES
  ('PROVA', 1, 2, 'S', 'C', ''), ('PROVA', 1, 5, 'S', 'C', ''),
  ('PROVA', 1, 20, 'S', 'E', '1'), ('PROVA', 1, 12, 'S', 'D', '2'),
  ('PROVA', 1001, 3, 'S', 'C', ''), ('PROVA', 1001, 5, 'S', 'C', ''),
- ('PROVA', 1001, 22, 'S', 'D', '1'), ('PROVA', 1001, 31, 'S', 'E', '2'), ('PROVA', 1001, 10, 'S', 'C', '3');
+ ('PROVA', 1001, 22, 'S', 'D', '1'), ('PROVA', 1001, 31, 'S', 'E', '2'), ('PROVA', 1001, 10, 'S', 'C', '3'),
+ ('PROVA', 1002, 4, 'S', 'C', ''), ('PROVA', 1002, 5, 'S', 'C', ''), ('PROVA', 1002, 30, 'S', 'F', '1');
 INSERT INTO dwfilt VALUES
  ('PROVA', 1001, 1, 10, 'Anno', 'N', 'N', ' >= ', '2023', '', '', 'N');
 

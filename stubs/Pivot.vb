@@ -1,9 +1,10 @@
 ' Stand-in for the host framework's pivot control NTSXXPIVT (in the host a wrapper of DevExpress XtraPivotGrid, which no
 ' registry serves) and for the enum CLE__XXPIVT.AreaCampo. Written from the module's callers: the control keeps the fields
 ' the form creates, computes the pivot from the DataSet the form assigns (rows and columns grouped by their fields' values,
-' data fields summed, calculated fields from their [alias] formula) and shows it in a read-only DataGridView. A strip of
-' field buttons above the grid lets the user move, sort, filter and hide fields.
+' data fields summed, calculated fields from their [alias] formula or as a summary of a field, e.g. PercentOfRow([alias]))
+' and shows it in a read-only DataGridView. A strip of field buttons above the grid lets the user move, sort, filter and hide fields.
 Imports System.Globalization
+Imports System.Text.RegularExpressions
 
 Namespace SytaVan
 
@@ -52,6 +53,22 @@ Namespace SytaVan
                 End Get
             End Property
 
+            ''' <summary>A formula "Kind([alias])" shows field alias summarised as the cells around it say (see RIEPILOGHI);
+            ''' Riepilogo is the kind ("" for plain arithmetic), CampoRiepilogo the alias.</summary>
+            Public ReadOnly Property Riepilogo As String
+                Get
+                    Dim m As Match = Regex.Match(Formula, "^\s*(\w+)\s*\(\s*\[([^\]]+)\]\s*\)\s*$")
+                    If m.Success AndAlso RIEPILOGHI.Contains(m.Groups(1).Value) Then Return m.Groups(1).Value
+                    Return ""
+                End Get
+            End Property
+
+            Public ReadOnly Property CampoRiepilogo As String
+                Get
+                    Return Regex.Match(Formula, "\[([^\]]+)\]").Groups(1).Value.Trim
+                End Get
+            End Property
+
             Public ReadOnly Property Titolo As String
                 Get
                     If CaptionColumn <> "" Then Return CaptionColumn
@@ -97,6 +114,11 @@ Namespace SytaVan
             Public Voce As Voce
             Public Campo As Campo
         End Class
+
+        ''' <summary>Summaries a calculated field can show of one data column: percentage of the row's total, of the column's
+        ''' total, change from the previous cell (in the row, along the column values; along the row values when there are
+        ''' no column fields) as a percentage or as a value.</summary>
+        Public Shared ReadOnly RIEPILOGHI As String() = {"PercentOfRow", "PercentOfColumn", "PercentVariation", "AbsoluteVariation"}
 
         Public Const TOTALE As String = "Totale"
         Public Const TOTALE_GENERALE As String = "Totale generale"
@@ -775,7 +797,7 @@ Namespace SytaVan
                     Dim kc As String() = CType(foglia(2), String()), vc As Object() = CType(foglia(3), Object())
                     Dim valori(campiDati.Count - 1) As Decimal?
                     For i As Integer = 0 To campiDati.Count - 1
-                        If campiDati(i).IsCalc Then valori(i) = Valuta(aggregati(IdPercorso(kr) & "|" & IdPercorso(kc)), vr, vc, campiDati(i))
+                        If campiDati(i).IsCalc Then valori(i) = ValoreCalc(kr, vr, kc, vc, campiDati(i))
                     Next
                     For lr As Integer = 0 To nR
                         For lc As Integer = 0 To nC
@@ -900,11 +922,63 @@ Namespace SytaVan
                     If sommeCalc.TryGetValue(id, sc) Then Return sc(campiDati.IndexOf(c))
                     Return Nothing
                 End If
-                Return Valuta(somme, vr, vc, c)
+                Return ValoreCalc(kr, vr, kc, vc, c)
             End If
             Dim j As Integer = tabDati.Columns.IndexOf(c.FieldName)
             If IsNumerico(tabDati.Columns(j).DataType) Then Return somme(j)
             Return somme(tabDati.Columns.Count + j)
+        End Function
+
+        ''' <summary>Value of calculated field c in a cell: its summary (Riepilogo) or its formula over the cell's sums.</summary>
+        Protected Overridable Function ValoreCalc(ByVal kr As String(), ByVal vr As Object(), ByVal kc As String(), ByVal vc As Object(), ByVal c As Campo) As Decimal?
+            If c.Riepilogo = "" Then Return Valuta(aggregati(IdPercorso(kr) & "|" & IdPercorso(kc)), vr, vc, c)
+            Dim v As Decimal? = Somma(kr, kc, c.CampoRiepilogo)
+            If Not v.HasValue Then Return Nothing
+            Dim d As Decimal? = Nothing
+            Select Case c.Riepilogo
+                Case "PercentOfRow"
+                    d = Somma(kr, New String() {}, c.CampoRiepilogo)
+                Case "PercentOfColumn"
+                    d = Somma(New String() {}, kc, c.CampoRiepilogo)
+                Case Else
+                    Dim p As Decimal? = Nothing
+                    If kc.Length > 0 Then
+                        Dim k As String = Precedente(radiceColonne, campiColonna, kc)
+                        If k IsNot Nothing Then p = Somma(kr, kc.Take(kc.Length - 1).Concat({k}).ToArray, c.CampoRiepilogo)
+                    ElseIf campiColonna.Count = 0 AndAlso kr.Length > 0 Then
+                        Dim k As String = Precedente(radiceRighe, campiRiga, kr)
+                        If k IsNot Nothing Then p = Somma(kr.Take(kr.Length - 1).Concat({k}).ToArray, kc, c.CampoRiepilogo)
+                    End If
+                    If Not p.HasValue Then Return Nothing
+                    If c.Riepilogo = "AbsoluteVariation" Then Return v.Value - p.Value
+                    d = Math.Abs(p.Value)
+                    v = v.Value - p.Value
+            End Select
+            If Not d.HasValue OrElse d.Value = 0 Then Return Nothing
+            Return v.Value * 100D / d.Value
+        End Function
+
+        ''' <summary>Sum of numeric column strAlias in the cell of row keys kr and column keys kc (Nothing when the cell has no data).</summary>
+        Protected Overridable Function Somma(ByVal kr As String(), ByVal kc As String(), ByVal strAlias As String) As Decimal?
+            Dim somme As Decimal() = Nothing
+            Dim j As Integer = tabDati.Columns.IndexOf(strAlias)
+            If j < 0 OrElse Not IsNumerico(tabDati.Columns(j).DataType) Then Return Nothing
+            If Not aggregati.TryGetValue(IdPercorso(kr) & "|" & IdPercorso(kc), somme) Then Return Nothing
+            Return somme(j)
+        End Function
+
+        ''' <summary>Key of the value shown before the last of chiavi among its siblings (Nothing for the first).</summary>
+        Protected Overridable Function Precedente(ByVal radice As Nodo, ByVal campi As List(Of Campo), ByVal chiavi As String()) As String
+            Dim nodo As Nodo = radice
+            For i As Integer = 0 To chiavi.Length - 2
+                nodo = nodo.Figli(chiavi(i))
+            Next
+            Dim figli As List(Of Nodo) = nodo.Figli.Values.ToList
+            figli.Sort(Function(a, b) Confronta(a.Valore, b.Valore))
+            If campi(chiavi.Length - 1).SortDescending Then figli.Reverse()
+            Dim n As Integer = figli.FindIndex(Function(f) f.Chiave = chiavi(chiavi.Length - 1))
+            If n <= 0 Then Return Nothing
+            Return figli(n - 1).Chiave
         End Function
 #End Region
 
