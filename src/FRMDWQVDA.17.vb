@@ -36,6 +36,7 @@ Partial Public Class FRMDWQVDA
           ' inherit the caption, format or type of the previous column.
           oCleQvda.strTipo = ""
           oCleQvda.strCaption = ""
+          oCleQvda.strCaptionColumn = ""
           oCleQvda.strFormat = ""
           oCleQvda.strPosColonna = ""
           oCleQvda.strVisible = ""
