@@ -1328,7 +1328,9 @@ Namespace SytaVan
             RaiseEvent NTSFocusedRowChanged(Me, New FocusedRowChangedEventArgs)
         End Sub
 
+        ''' <summary>Raised only while a row is focused: a grid left without rows (emptied or unbound) has no cell to be on.</summary>
         Protected Overrides Sub OnRowColChanged()
+            If NTSGetCurrentDataRow() Is Nothing Then Return
             Dim e As New NTSRowColChangeEventArgs
             RaiseEvent NTSRowColChange(Me, e)
         End Sub
