@@ -9,11 +9,13 @@
 -- DWESCL: users/roles without the extended view.
 -- Data warehouse: DWMOVI (document lines) and the look-ups its dimensions read: ANAGRA, ARTICO, TABZONE, TABGMER,
 --   TABAEXT; and the look-ups of the detail window: TABANAZ, TABCAUC, PRINOT, TESTDOC.
+-- Selection lists of the ERP, written by "Esporta lista selezionata": TABLSEL (header), LISTSEL (accounts), LISTSAR (articles).
 
 BEGIN;
 
 DROP TABLE IF EXISTS dwimsto, dwselvis, dwcrus, dwlayoute, dwcamcal, dwfilt, dwimdim, tabdwim, tabdime, tabscen,
-    dwescl, dwmovi, anagra, artico, tabzone, tabgmer, tabaext, tabanaz, tabcauc, prinot, testdoc CASCADE;
+    dwescl, dwmovi, anagra, artico, tabzone, tabgmer, tabaext, tabanaz, tabcauc, prinot, testdoc,
+    tablsel, listsel, listsar CASCADE;
 
 -- Scenarios. tb_sqlfrom is the FROM clause of the fact query (the fact table and the joins to its look-ups),
 -- tb_sqlwhere a condition always applied. tb_attivo 'N': the scenario cannot be chosen.
@@ -273,6 +275,30 @@ CREATE TABLE testdoc (
     td_numdoc integer NOT NULL,
     td_retail char(1) NOT NULL DEFAULT 'N',
     PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numdoc)
+);
+
+-- Selection lists: tb_tipolsel C customers/suppliers (their accounts in LISTSEL), A articles (LISTSAR); a list is
+-- written again whole when its code is reused.
+CREATE TABLE tablsel (
+    codditt     varchar(12) NOT NULL,
+    tb_tipolsel char(1) NOT NULL,
+    tb_codlsel  integer NOT NULL CHECK (tb_codlsel BETWEEN 1 AND 9999),
+    tb_deslsel  varchar(60) NOT NULL DEFAULT '',
+    PRIMARY KEY (codditt, tb_tipolsel, tb_codlsel)
+);
+
+CREATE TABLE listsel (
+    codditt    varchar(12) NOT NULL,
+    ls_codlsel integer NOT NULL,
+    ls_conto   integer NOT NULL,
+    PRIMARY KEY (codditt, ls_codlsel, ls_conto)
+);
+
+CREATE TABLE listsar (
+    codditt    varchar(12) NOT NULL,
+    la_codlsel integer NOT NULL,
+    la_codart  varchar(20) NOT NULL,
+    PRIMARY KEY (codditt, la_codlsel, la_codart)
 );
 
 -- ===================================================================================================== seed

@@ -74,6 +74,8 @@ Namespace SytaVan
         Public Property GruppiAdmin As New List(Of String)
         ''' <summary>When set (by a test), answers the message boxes instead of the user: (text, buttons) -> answer.</summary>
         Public Shared Risposta As Func(Of String, MessageBoxButtons, DialogResult)
+        ''' <summary>When set (by a test), answers InputBoxNew instead of the user: (text, proposed value) -> answer.</summary>
+        Public Shared RispostaTesto As Func(Of String, String, String)
         Public Shared Corrente As CLE__APP
 
         ''' <summary>Reads the host settings (host.ini in the settings folder) over the defaults for this machine.</summary>
@@ -131,15 +133,14 @@ Namespace SytaVan
             Return Chiedi(strTesto, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         End Function
 
-        ''' <summary>Asks for a line of text; "" when cancelled.</summary>
-        Public Overridable Function InputBoxNew(ByVal strTesto As String, Optional ByVal strTitolo As String = "", Optional ByVal strDefault As String = "") As String
-            If Risposta IsNot Nothing Then
-                Return If(Risposta(strTesto, MessageBoxButtons.OKCancel) = DialogResult.OK, strDefault, "")
-            End If
+        ''' <summary>Asks for a line of text, proposing strDefault; "" when cancelled. strTipo "N" asks for a number.</summary>
+        Public Overridable Function InputBoxNew(ByVal strTesto As String, Optional ByVal strDefault As String = "", Optional ByVal strTipo As String = "") As String
+            If RispostaTesto IsNot Nothing Then Return RispostaTesto(strTesto, strDefault)
             Using frm As New Form, ed As New TextBox, ok As New Button, lb As New Label
-                frm.Text = strTitolo : frm.Width = 420 : frm.Height = 150
+                frm.Text = "Analisi dati datawarehouse" : frm.Width = 420 : frm.Height = 150
                 lb.Text = strTesto : lb.SetBounds(8, 8, 390, 40)
                 ed.Text = strDefault : ed.SetBounds(8, 50, 390, 20)
+                If strTipo = "N" Then ed.TextAlign = HorizontalAlignment.Right
                 ok.Text = "Ok" : ok.DialogResult = DialogResult.OK : ok.SetBounds(320, 78, 78, 24)
                 frm.Controls.AddRange(New Control() {lb, ed, ok})
                 frm.AcceptButton = ok

@@ -9,6 +9,8 @@ Imports System.Threading
 Public Class Finestra
     Public Shared ReadOnly Messaggi As New List(Of String)
     Public Shared ReadOnly Risposte As New Queue(Of DialogResult)
+    ''' <summary>Answers to the host's text questions (InputBoxNew), recorded in Messaggi too; the proposed value when empty.</summary>
+    Public Shared ReadOnly RisposteTesto As New Queue(Of String)
     Private Shared ReadOnly Dialoghi As New List(Of KeyValuePair(Of Type, Action(Of Form)))
 
     ''' <summary>The next form of type T that is shown modally is handed to azione (which closes it, e.g. through its Ok button).</summary>
@@ -57,6 +59,11 @@ Public Class Finestra
         RicaricaDb()
         Messaggi.Clear()
         Risposte.Clear()
+        RisposteTesto.Clear()
+        CLE__APP.RispostaTesto = Function(testo, proposta)
+                                     Messaggi.Add(testo)
+                                     Return If(RisposteTesto.Count > 0, RisposteTesto.Dequeue(), proposta)
+                                 End Function
         CLE__APP.Risposta = Function(testo, bottoni)
                                 Messaggi.Add(testo)
                                 If Risposte.Count > 0 Then Return Risposte.Dequeue()

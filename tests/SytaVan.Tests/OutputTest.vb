@@ -1,0 +1,263 @@
+Imports System.IO
+Imports NPOI.SS.UserModel
+Imports PdfSharp.Pdf.Content
+Imports PdfSharp.Pdf.Content.Objects
+Imports PdfSharp.Pdf.IO
+
+''' <summary>Issue 10: print and export of grid, pivot and chart, selection lists, the scheduled PDF run and the call
+''' parameters. Statistic 1001 of the seed (Fatturato per zona e gruppo). This machine has no printer: a print goes to
+''' a PDF file in AscDir, whose name the host's message gives.</summary>
+Public Class OutputTest
+
+#Region "Aiuti"
+    Private Const STATISTICA As String = "Fatturato per zona e gruppo"
+
+    Private Shared Function Apri1001() As FRMDWQVDA
+        Dim frm As FRMDWQVDA = Finestra.Apri()
+        Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
+                                             f.cbScenario.SelectedValue = "9"
+                                             f.cbStatistica.SelectedValue = "1001"
+                                             f.cmdOk.PerformClick()
+                                         End Sub)
+        frm.tlbApri.PerformClick()
+        Return frm
+    End Function
+
+    Private Shared Function Cartella() As String
+        Dim strDir As String = Path.Combine(CLE__MENU.SettingsDir(), "output-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strDir)
+        Return strDir
+    End Function
+
+    ''' <summary>Answers the next save dialog with strFile, as the user typing the name and pressing Save.</summary>
+    Private Shared Sub Salva(ByVal strFile As String)
+        Dim t As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.GetType().Name = "DialogForm")
+                               If f Is Nothing Then Return
+                               t.Dispose()
+                               Dim controlli As List(Of Control) = Tutti(f)
+                               controlli.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
+                               controlli.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function Tutti(ByVal c As Control) As List(Of Control)
+        Dim l As New List(Of Control)
+        For Each x As Control In c.Controls
+            l.Add(x)
+            l.AddRange(Tutti(x))
+        Next
+        Return l
+    End Function
+
+    ''' <summary>The cells a DataGridView shows: the header texts, then the formatted cells of each row.</summary>
+    Private Shared Function Schermo(ByVal ctl As Control) As List(Of String())
+        Dim dgv As DataGridView = ctl.Controls.OfType(Of DataGridView).First()
+        Dim righe As New List(Of String()) From {dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText).ToArray()}
+        For Each r As DataGridViewRow In dgv.Rows
+            righe.Add(r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(If(c.FormattedValue, ""))).ToArray())
+        Next
+        Return righe
+    End Function
+
+    ''' <summary>The numbers a DataGridView shows, row by row, as text.</summary>
+    Private Shared Function Numeri(ByVal ctl As Control) As List(Of String)
+        Dim dgv As DataGridView = ctl.Controls.OfType(Of DataGridView).First()
+        Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).
+            Where(Function(c) TypeOf c.Value Is Decimal OrElse TypeOf c.Value Is Integer).Select(Function(c) CDec(c.Value).ToString("0.##")))).ToList()
+    End Function
+
+    ''' <summary>The numeric cells of the first sheet of a workbook, row by row, as text.</summary>
+    Private Shared Function NumeriExcel(ByVal strFile As String) As List(Of String)
+        Using fs As New FileStream(strFile, FileMode.Open, FileAccess.Read)
+            Dim sh As ISheet = WorkbookFactory.Create(fs).GetSheetAt(0)
+            Dim righe As New List(Of String)
+            For i As Integer = 0 To sh.LastRowNum
+                Dim r As IRow = sh.GetRow(i)
+                Dim valori As IEnumerable(Of String) = r.Cells.Where(Function(c) c.CellType = CellType.Numeric).Select(Function(c) CDec(c.NumericCellValue).ToString("0.##"))
+                If valori.Any() Then righe.Add(String.Join("|", valori))
+            Next
+            Return righe
+        End Using
+    End Function
+
+    ''' <summary>The texts written on the pages of a PDF, and how many pictures it has.</summary>
+    Private Shared Function TestiPdf(ByVal strFile As String, Optional ByRef nFigure As Integer = 0) As List(Of String)
+        Dim testi As New List(Of String)
+        nFigure = 0
+        Using pdf As PdfSharp.Pdf.PdfDocument = PdfReader.Open(strFile, PdfDocumentOpenMode.Import)
+            For Each pg As PdfSharp.Pdf.PdfPage In pdf.Pages
+                For Each o As CObject In ContentReader.ReadContent(pg)
+                    Dim op As COperator = TryCast(o, COperator)
+                    If op Is Nothing Then Continue For
+                    If op.OpCode.Name = "Tj" Then testi.Add(CType(op.Operands(0), CString).Value)
+                    If op.OpCode.Name = "Do" Then nFigure += 1
+                Next
+            Next
+        End Using
+        Return testi
+    End Function
+
+    ''' <summary>The file named between "|" in the host's message about a print written to a file.</summary>
+    Private Shared Function FileStampa() As String
+        Dim strMsg As String = Finestra.Messaggi.Last(Function(m) m.StartsWith("Nessuna stampante"))
+        Finestra.Messaggi.Remove(strMsg)
+        Return strMsg.Split("|"c)(1)
+    End Function
+
+    Private Shared Function Sql(ByVal strSQL As String) As List(Of String)
+        Dim righe As New List(Of String)
+        Using cn As New Npgsql.NpgsqlConnection(New CLE__APP().Db.Connessione)
+            cn.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(strSQL, cn), rd As Npgsql.NpgsqlDataReader = cmd.ExecuteReader()
+                While rd.Read()
+                    righe.Add(String.Join("|", Enumerable.Range(0, rd.FieldCount).Select(Function(i) CStr(rd(i)).Trim)))
+                End While
+            End Using
+        End Using
+        Return righe
+    End Function
+#End Region
+
+    <Fact>
+    Public Sub Job1_StampaDiGrigliaPivotEGraficoConIntestazioni()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = Apri1001()
+                            frm.tsQvda.SelectedTabPageIndex = 2
+                            frm.tlbStampaVideo.PerformClick()
+                            Dim griglia As List(Of String()) = Schermo(frm.grGriglia)
+                            Dim testi As List(Of String) = TestiPdf(FileStampa())
+                            Assert.True(griglia.Count > 2)
+                            Assert.All(griglia.SelectMany(Function(r) r).Where(Function(s) s <> ""), Sub(s) Assert.Contains(s, testi))
+
+                            frm.tsQvda.SelectedTabPageIndex = 3
+                            Finestra.AlDialogo(Of FRMDWPRNT)(Sub(f)
+                                                                 f.ckPivot.Checked = True
+                                                                 f.ckGrafico.Checked = True
+                                                                 f.opRidimensiona.Checked = True
+                                                                 f.edPerc.Text = "50"
+                                                                 f.cmdOk.PerformClick()
+                                                             End Sub)
+                            frm.tlbStampa.PerformClick()
+                            Dim nFigure As Integer
+                            Dim grafico As List(Of String) = TestiPdf(FileStampa(), nFigure)
+                            Assert.Equal(1, nFigure)
+                            testi = TestiPdf(FileStampa())
+                            Assert.Contains("Statistica: " & STATISTICA, testi)
+                            Assert.Contains("Pagina: 1 di 1", testi)
+                            Assert.Contains(testi, Function(s) s.StartsWith("Azienda: dwqvda") AndAlso s.Contains(" - Utente: "))
+                            Assert.All(Schermo(frm.cePivt).Skip(1).SelectMany(Function(r) r).Where(Function(s) s <> ""), Sub(s) Assert.Contains(s, testi))
+                            Assert.Contains("Statistica: " & STATISTICA, grafico)
+                            Assert.Empty(Finestra.Messaggi)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Job2_IFileEsportatiHannoIValoriDelloSchermo()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim strDir As String = Cartella()
+                            frm.tsQvda.SelectedTabPageIndex = 2
+                            Salva(Path.Combine(strDir, "griglia"))
+                            frm.tlbStampaExcel.PerformClick()
+                            Assert.Equal(Numeri(frm.grGriglia), NumeriExcel(Path.Combine(strDir, "griglia.xls")))
+                            Salva(Path.Combine(strDir, "griglia.rtf"))
+                            frm.tlbStampaWord.PerformClick()
+                            Dim rtf As String = File.ReadAllText(Path.Combine(strDir, "griglia.rtf"))
+                            Assert.StartsWith("{\rtf1", rtf)
+                            Assert.All(Schermo(frm.grGriglia).Skip(1).SelectMany(Function(r) r), Sub(s) Assert.Contains(s & "\cell", rtf))
+
+                            frm.tsQvda.SelectedTabPageIndex = 3
+                            Dim pivot As List(Of String()) = Schermo(frm.cePivt)
+                            Dim valoriPivot As List(Of String) = Numeri(frm.cePivt)
+                            For Each voce As KeyValuePair(Of NTSBarMenuItem, String) In {
+                                    New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaExcel, "p.xls"), New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaExcel2007, "p.xlsx"),
+                                    New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaPdf, "p.pdf"), New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaHtml, "p.html"),
+                                    New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaText, "p.txt"), New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaRtf, "p.rtf")}
+                                Salva(Path.Combine(strDir, voce.Value))
+                                voce.Key.PerformClick()
+                            Next
+                            Assert.Equal(valoriPivot, NumeriExcel(Path.Combine(strDir, "p.xls")))
+                            Assert.Equal(valoriPivot, NumeriExcel(Path.Combine(strDir, "p.xlsx")))
+                            Dim celle As List(Of String) = pivot.Skip(1).SelectMany(Function(r) r).Where(Function(s) s <> "").ToList()
+                            Dim pdf As List(Of String) = TestiPdf(Path.Combine(strDir, "p.pdf"))
+                            Assert.All(celle, Sub(s) Assert.Contains(s, pdf))
+                            Dim html As String = File.ReadAllText(Path.Combine(strDir, "p.html"))
+                            Assert.All(celle, Sub(s) Assert.Contains(">" & Net.WebUtility.HtmlEncode(s) & "<", html))
+                            Assert.Contains("{\b " & NTSXXPIVT.TOTALE_GENERALE & "}\cell", File.ReadAllText(Path.Combine(strDir, "p.rtf")))
+                            ' Statistic 1001 merges the rows (bUnisciRighe): a label the same as the one above is left empty.
+                            Assert.True(frm.oCleQvda.bUnisciRighe)
+                            Dim testo As List(Of String()) = File.ReadAllLines(Path.Combine(strDir, "p.txt")).Select(Function(l) l.Split(ControlChars.Tab)).ToList()
+                            testo = testo.Skip(testo.Count - pivot.Count + 1).ToList()
+                            For r As Integer = 1 To pivot.Count - 1
+                                For j As Integer = 0 To pivot(r).Length - 1
+                                    Assert.True(testo(r - 1)(j) = pivot(r)(j) OrElse (testo(r - 1)(j) = "" AndAlso pivot(r)(j) = pivot(r - 1)(j)), pivot(r)(j))
+                                Next
+                            Next
+
+                            frm.tsQvda.SelectedTabPageIndex = 6
+                            Salva(Path.Combine(strDir, "grafico"))
+                            frm.tlbEsportaPdf.PerformClick()
+                            Dim nFigure As Integer
+                            TestiPdf(Path.Combine(strDir, "grafico.pdf"), nFigure)
+                            Assert.Equal(1, nFigure)
+                            Assert.Empty(Finestra.Messaggi)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Job3_ListaSelezionataScriveICodiciDelRisultato()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = Apri1001()
+                            ' The code asked, confirmed as proposed, is not a number from 1 to 9999: refused, nothing written.
+                            Finestra.Risposte.Enqueue(DialogResult.OK)
+                            frm.tlbEsportaListsel.PerformClick()
+                            Assert.Contains("In codice lista deve essere compreso tra 1 e 9999. Operazione annullata", Finestra.Messaggi)
+                            Assert.Empty(Sql("SELECT * FROM tablsel"))
+                            ' Without a result there are no codes; the grid tab runs the statistic.
+                            Assert.False(frm.oCleQvda.CreaListaSelez(True, 7, "vecchia"))
+                            Assert.Contains("Nessun dato estratto: eseguire prima la statistica.", Finestra.Messaggi)
+                            frm.tsQvda.SelectedTabPageIndex = 2
+                            ' What GeneraListaSelez asks of the entity with a valid code; a second list of the same code replaces it.
+                            Assert.True(frm.oCleQvda.CreaListaSelez(True, 7, "vecchia"))
+                            Assert.True(frm.oCleQvda.CreaListaSelez(True, 7, frm.edStatistica.Text))
+                            Assert.True(frm.oCleQvda.CreaListaSelez(False, 7, frm.edStatistica.Text))
+                            Assert.Equal({"PROVA|A|7|" & STATISTICA, "PROVA|C|7|" & STATISTICA}, Sql("SELECT * FROM tablsel ORDER BY tb_tipolsel"))
+                            Assert.Equal(Sql("SELECT DISTINCT dw_codart FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 AND dw_codart <> '' ORDER BY 1"),
+                                         Sql("SELECT la_codart FROM listsar WHERE la_codlsel = 7 ORDER BY 1"))
+                            Assert.Equal(Sql("SELECT DISTINCT dw_conto FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 ORDER BY 1"),
+                                         Sql("SELECT ls_conto FROM listsel WHERE ls_codlsel = 7 ORDER BY 1"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Job4_LaPartenzaSchedulataScriveIlPdfEChiude()
+        Finestra.Esegui(Sub()
+                            Dim strDir As String = Cartella()
+                            Dim strBub As String = Path.Combine(strDir, "BNDWQVDA.BUB")
+                            File.WriteAllLines(strBub, {"Statistica=1001", "Export=PIVOT", "Dir=" & strDir})
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/batch", strBub)
+                            Assert.False(frm.Visible)
+                            Dim testi As List(Of String) = TestiPdf(Path.Combine(strDir, STATISTICA & "_Pivot.pdf"))
+                            Assert.Contains(NTSXXPIVT.TOTALE_GENERALE, testi)
+                            Assert.Empty(Finestra.Messaggi)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Job5_IParametriAprononoLaStatisticaORestituisconoIlValore()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
+                            Assert.True(frm.Visible)
+                            Assert.Equal(STATISTICA, frm.edStatistica.Text)
+                            frm.Close()
+                            frm = Finestra.Apri("/param", "APRI;1001;fatturato")
+                            Assert.False(frm.Visible)
+                            Assert.Equal(CDec(Sql("SELECT SUM(dw_valore) FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023")(0)),
+                                         CDec(frm.oCallParams.strPar1))
+                            Assert.Empty(Finestra.Messaggi)
+                        End Sub)
+    End Sub
+End Class
