@@ -413,12 +413,24 @@ Partial Public Class CLEDWQVDA
         End Try
     End Sub
 
-    ''' <summary>The header or the choice of facts/dimensions has changed, or the statistic is new (bHasChanges).</summary>
+    ''' <summary>The header (also while its description is being edited through the window's binding) or the choice of
+    ''' facts/dimensions has changed, or the statistic is new (bHasChanges).</summary>
     Public Overridable ReadOnly Property RecordIsChanged As Boolean
         Get
-            Return bHasChanges OrElse dsQvdaShared.HasChanges OrElse dsTabdimeShared.HasChanges
+            Return bHasChanges OrElse dsQvdaShared.HasChanges OrElse dsTabdimeShared.HasChanges OrElse TestataInModifica()
         End Get
     End Property
+
+    ''' <summary>The header row holds an edit not yet ended (a proposed value) that differs from its value.</summary>
+    Protected Overridable Function TestataInModifica() As Boolean
+        For Each dr As DataRow In dsQvdaShared.Tables("DWQVDA").Rows
+            If Not dr.HasVersion(DataRowVersion.Proposed) OrElse Not dr.HasVersion(DataRowVersion.Current) Then Continue For
+            For Each dc As DataColumn In dr.Table.Columns
+                If Not Object.Equals(dr(dc, DataRowVersion.Proposed), dr(dc, DataRowVersion.Current)) Then Return True
+            Next
+        Next
+        Return False
+    End Function
 
     ''' <summary>After a save: nothing is pending any more.</summary>
     Public Overridable Sub ResetHasChanges()
@@ -519,12 +531,8 @@ Partial Public Class CLEDWQVDA
         Next
     End Sub
 
-    ''' <summary>Deletes statistic lCoddwim with all its details and history. Standard statistics (1-999) stay.</summary>
+    ''' <summary>Deletes statistic lCoddwim with all its details and history.</summary>
     Public Overridable Sub DeleteDoc()
-        If lCoddwim >= 1 And lCoddwim <= 999 Then
-            MsgErr(130900000000000003, "La statistica |" & lCoddwim & "| e' una statistica standard: non puo' essere eliminata.")
-            Return
-        End If
         If lCoddwim = 0 Then Return
         Dim lista As New List(Of CLDDWQVDAComando)
         For i As Integer = 0 To TABELLE_STATISTICA.GetLength(0) - 1
@@ -554,7 +562,7 @@ Partial Public Class CLEDWQVDA
         Try
             If Not CheckStatistica(strDes) Then Return False
             If lCoddwim < 1 Or lCoddwim > 9999 Then
-                MsgErr(130900000000000005, "Attenzione!" & vbCrLf & "Indicare un codice statistica valido (da 1 a 9999).")
+                MsgErr(130900000000000005, "Attenzione!" & vbCrLf & "Indicare un codice statistica valido.")
                 Return False
             End If
             Return True
@@ -579,7 +587,7 @@ Partial Public Class CLEDWQVDA
             End If
             Dim n As Integer = CLN__STD.NTSCInt(strNumord)
             If n < 1 Or n > 9999 Then
-                MsgErr(130900000000000005, "Attenzione!" & vbCrLf & "Indicare un codice statistica valido (da 1 a 9999).")
+                MsgErr(130900000000000005, "Attenzione!" & vbCrLf & "Indicare un codice statistica valido.")
                 Return False
             End If
             If CLN__STD.NTSCInt(oCldQvda.Scalare("SELECT COUNT(*) FROM tabdwim WHERE codditt = @p0 AND tb_coddwim = @p1", strDittaCorrente, n)) > 0 Then
