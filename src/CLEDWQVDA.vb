@@ -93,7 +93,7 @@ Partial Public Class CLEDWQVDA
     Public bDisattivaTotaliRiga As Boolean
     Public bDisattivaTotaliColonna As Boolean
     Public bDisTotGen As Boolean
-    Public bDisattivaTotaliGeneraliGr As Boolean
+    Public bDisattivaTotaliGeneraliGr As Boolean = True
     Public bEscludiValZero As Boolean
     Public bColor As Boolean
     Public b3D As Boolean
@@ -347,6 +347,16 @@ Partial Public Class CLEDWQVDA
         dsDwarehe.Tables("DWAREHE").Clear()
     End Sub
 
+    ''' <summary>The chart's options as the window's buttons start (bars, legend, values, no 3D, grand totals off).</summary>
+    Public Overridable Sub OpzioniGraficoPredefinite()
+        strViewType = "0"
+        b3D = False
+        bLegenda = True
+        bPiePercentuale = False
+        bEtichetteNonSovrapposte = False
+        bDisattivaTotaliGeneraliGr = True
+    End Sub
+
     ''' <summary>New statistic of scenario nTipoScenario (lCoddwim 0): empty header and options.</summary>
     Public Overridable Sub Nuovo(ByRef ds As DataSet)
         Try
@@ -358,6 +368,7 @@ Partial Public Class CLEDWQVDA
             strAlimDwimnote = ""
             strAlimSelwherem = ""
             SvuotaDettagli()
+            OpzioniGraficoPredefinite()
             ImpostaTestata(lCoddwim, ".")
             ds = dsQvdaShared
         Catch ex As Exception
@@ -373,6 +384,7 @@ Partial Public Class CLEDWQVDA
             bCreaQuery = False
             bApplicaVisFactDim = False
             SvuotaDettagli()
+            OpzioniGraficoPredefinite()
             GetTabdwim(CLN__STD.NTSCStr(lCoddwim), dsTmp)
             If dsTabdwimShared.Tables("TABDWIM").Rows.Count > 0 Then
                 With dsTabdwimShared.Tables("TABDWIM").Rows(0)

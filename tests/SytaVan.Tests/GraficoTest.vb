@@ -103,6 +103,28 @@ Public Class GraficoTest
     End Sub
 
     <Fact>
+    Public Sub UnAltraStatisticaRipartedaiTipiIniziali()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = ApriGrafico()
+                            frm.tlbTorta.PerformClick()
+                            frm.tlbDisattivaTotaliGeneraliGr.PerformClick()
+                            ' another statistic: the buttons start again from bars and grand totals off, and so does the chart
+                            Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
+                                                                 f.cbScenario.SelectedValue = "9"
+                                                                 f.cbStatistica.SelectedValue = "1001"
+                                                                 f.cmdOk.PerformClick()
+                                                             End Sub)
+                            frm.tlbApri.PerformClick()
+                            frm.tsQvda.SelectedTabPageIndex = 3
+                            frm.tsQvda.SelectedTabPageIndex = 6
+                            Assert.True(frm.tlbBarre.Down)
+                            Assert.Equal("0", Stato(Of String)(frm.ceChar, "strViewType"))
+                            Assert.True(frm.tlbDisattivaTotaliGeneraliGr.Down)
+                            Assert.DoesNotContain(NTSXXPIVT.TOTALE_GENERALE, Serie(frm.ceChar)(0).Item2)
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Job3_CopiaNegliAppuntiCopiaIlGrafico()
         ' Mono's clipboard keeps the image's format, but under Xvfb it does not give the image back (GetImage is Nothing):
         ' only that an image was put there can be checked.
