@@ -211,19 +211,24 @@ Public Class OutputTest
     Public Sub Job3_ListaSelezionataScriveICodiciDelRisultato()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Apri1001()
-                            ' The code asked, confirmed as proposed, is not a number from 1 to 9999: refused, nothing written.
-                            Finestra.Risposte.Enqueue(DialogResult.OK)
+                            ' The code proposed (0) and one beyond 9999 are refused, nothing written.
                             frm.tlbEsportaListsel.PerformClick()
-                            Assert.Contains("In codice lista deve essere compreso tra 1 e 9999. Operazione annullata", Finestra.Messaggi)
+                            Finestra.RisposteTesto.Enqueue("10000")
+                            frm.tlbEsportaListsar.PerformClick()
+                            Assert.Equal(2, Finestra.Messaggi.Where(Function(m) m = "In codice lista deve essere compreso tra 1 e 9999. Operazione annullata").Count)
                             Assert.Empty(Sql("SELECT * FROM tablsel"))
                             ' Without a result there are no codes; the grid tab runs the statistic.
-                            Assert.False(frm.oCleQvda.CreaListaSelez(True, 7, "vecchia"))
+                            Finestra.RisposteTesto.Enqueue("7")
+                            frm.tlbEsportaListsar.PerformClick()
                             Assert.Contains("Nessun dato estratto: eseguire prima la statistica.", Finestra.Messaggi)
                             frm.tsQvda.SelectedTabPageIndex = 2
-                            ' What GeneraListaSelez asks of the entity with a valid code; a second list of the same code replaces it.
-                            Assert.True(frm.oCleQvda.CreaListaSelez(True, 7, "vecchia"))
-                            Assert.True(frm.oCleQvda.CreaListaSelez(True, 7, frm.edStatistica.Text))
-                            Assert.True(frm.oCleQvda.CreaListaSelez(False, 7, frm.edStatistica.Text))
+                            ' An existing list of the same code is replaced.
+                            Sql("INSERT INTO tablsel VALUES ('PROVA', 'A', 7, 'vecchia'); INSERT INTO listsar VALUES ('PROVA', 7, 'VECCHIO')")
+                            Finestra.RisposteTesto.Enqueue("7")
+                            Finestra.RisposteTesto.Enqueue("7")
+                            frm.tlbEsportaListsar.PerformClick()
+                            frm.tlbEsportaListsel.PerformClick()
+                            Assert.Equal(2, Finestra.Messaggi.Where(Function(m) m = "Lista generata correttamente").Count)
                             Assert.Equal({"PROVA|A|7|" & STATISTICA, "PROVA|C|7|" & STATISTICA}, Sql("SELECT * FROM tablsel ORDER BY tb_tipolsel"))
                             Assert.Equal(Sql("SELECT DISTINCT dw_codart FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 AND dw_codart <> '' ORDER BY 1"),
                                          Sql("SELECT la_codart FROM listsar WHERE la_codlsel = 7 ORDER BY 1"))
@@ -233,12 +238,23 @@ Public Class OutputTest
     End Sub
 
     <Fact>
-    Public Sub Job4_LaPartenzaSchedulataScriveIlPdfEChiude()
+    Public Sub Job4_SchedulaEPartenzaSchedulataScrivonoIlPdfEChiudono()
         Finestra.Esegui(Sub()
                             Dim strDir As String = Cartella()
-                            Dim strBub As String = Path.Combine(strDir, "BNDWQVDA.BUB")
-                            File.WriteAllLines(strBub, {"Statistica=1001", "Export=PIVOT", "Dir=" & strDir})
-                            Dim frm As FRMDWQVDA = Finestra.Apri("/batch", strBub)
+                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim strBub As String = Path.Combine(frm.oApp.AscDir, "BNDWQVDA.BUB")
+                            File.Delete(strBub)
+                            ' The pivot (Yes), to a folder that does not exist: refused.
+                            Finestra.RisposteTesto.Enqueue(Path.Combine(strDir, "manca"))
+                            frm.tlbSchedula.PerformClick()
+                            Assert.Contains("Directory inesistente. Operazione annullata", Finestra.Messaggi)
+                            Assert.False(File.Exists(strBub))
+                            Finestra.RisposteTesto.Enqueue(strDir)
+                            frm.tlbSchedula.PerformClick()
+                            Assert.Equal({"Statistica=1001", "Export=PIVOT", "Dir=" & strDir}, File.ReadAllLines(strBub))
+                            frm.Close()
+
+                            frm = Finestra.Apri("/batch", strBub)
                             Assert.False(frm.Visible)
                             Dim testi As List(Of String) = TestiPdf(Path.Combine(strDir, STATISTICA & "_Pivot.pdf"))
                             Assert.Contains(NTSXXPIVT.TOTALE_GENERALE, testi)
