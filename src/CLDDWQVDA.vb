@@ -67,14 +67,6 @@ Public Class CLDDWQVDA
         End Using
     End Function
 
-    Public Overridable Function Esegui(ByVal strSQL As String, ByVal ParamArray valori() As Object) As Integer
-        Using conn As NpgsqlConnection = ApriConnessione()
-            Using cmd As NpgsqlCommand = CreaComando(conn, strSQL, valori)
-                Return cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Function
-
     ''' <summary>Runs the statements in one transaction: all of them or none.</summary>
     Public Overridable Sub EseguiTransazione(ByVal lista As List(Of CLDDWQVDAComando))
         Using conn As NpgsqlConnection = ApriConnessione()

@@ -43,8 +43,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Facts/dimensions hidden in the grids for statistic lCoddwim (DWSELVIS), marked in TABDIME.</summary>
     Public Overridable Sub GetDwselvis(ByRef ds As DataSet)
         Try
-            oCldQvda.Leggi(dsDwselvisShared.Tables("DWSELVIS"), "SELECT * FROM dwselvis WHERE codditt = @p0 AND sv_coddwim = @p1",
-                           strDittaCorrente, lCoddwim)
+            LeggiStatistica(dsDwselvisShared.Tables("DWSELVIS"), "dwselvis", "sv_coddwim", lCoddwim)
             For Each drVis As DataRow In dsDwselvisShared.Tables("DWSELVIS").Rows
                 For Each dr As DataRow In dsTabdimeShared.Tables("TABDIME").Select("tb_coddimd = " & CLN__STD.NTSCInt(drVis("sv_coddimd")))
                     dr("xx_nascondi") = IIf(CLN__STD.NTSCStr(drVis("sv_nascondi")) = "S", "S", "N")
@@ -133,9 +132,7 @@ Partial Public Class CLEDWQVDA
         Try
             For Each dr As DataRow In dsTabdimeShared.Tables("TABDIME").Rows
                 If dr.RowState = DataRowState.Deleted Then Continue For
-                Dim bInvariata As Boolean = (dr.RowState = DataRowState.Unchanged)
-                CopiaSeDiverso(dr, "xx_visdet", IIf(CLN__STD.NTSCStr(dr("tb_visdet")) = "S" Or CLN__STD.NTSCStr(dr("xx_selez")) = "S", "S", "N"))
-                If bInvariata Then dr.AcceptChanges()
+                CopiaSenzaModifica(dr, "xx_visdet", IIf(CLN__STD.NTSCStr(dr("tb_visdet")) = "S" Or CLN__STD.NTSCStr(dr("xx_selez")) = "S", "S", "N"))
             Next
         Catch ex As Exception
             GestErrore(ex)
@@ -209,11 +206,7 @@ Partial Public Class CLEDWQVDA
                 Dim p As String = PREFISSI(i)
                 For Each drV As DataRow In DsVista(i).Tables("TABDIME").Rows
                     If drV.RowState = DataRowState.Deleted Then Continue For
-                    If CLN__STD.NTSCStr(drV(p & "_flcombo")) = "N" AndAlso CLN__STD.NTSCStr(drV("xx_" & p & "valcombo")) <> "C" Then
-                        Dim bModificata As Boolean = (drV.RowState <> DataRowState.Unchanged)
-                        drV("xx_" & p & "valcombo") = "C"
-                        If Not bModificata Then drV.AcceptChanges()
-                    End If
+                    If CLN__STD.NTSCStr(drV(p & "_flcombo")) = "N" Then CopiaSenzaModifica(drV, "xx_" & p & "valcombo", "C")
                 Next
             Next
         Catch ex As Exception
@@ -243,6 +236,13 @@ Partial Public Class CLEDWQVDA
         If CLN__STD.NTSCStr(dr(strColonna)) <> CLN__STD.NTSCStr(oValore) Then dr(strColonna) = CLN__STD.NTSCStr(oValore)
     End Sub
 
+    ''' <summary>As CopiaSeDiverso, but a row that had no pending edit does not count as changed afterwards.</summary>
+    Protected Overridable Sub CopiaSenzaModifica(ByVal dr As DataRow, ByVal strColonna As String, ByVal oValore As Object)
+        Dim bInvariata As Boolean = (dr.RowState = DataRowState.Unchanged)
+        CopiaSeDiverso(dr, strColonna, oValore)
+        If bInvariata Then dr.AcceptChanges()
+    End Sub
+
     ''' <summary>Accepts the edits of view i: a dimension just chosen gets the next order, one no longer chosen loses
     ''' it; a dimension without description is shown by code. The choices go into TABDIME.</summary>
     Public Overridable Function SalvaVista(ByVal i As Integer) As Boolean
@@ -252,10 +252,6 @@ Partial Public Class CLEDWQVDA
             For Each drV As DataRow In DsVista(i).Tables("TABDIME").Rows
                 If drV.RowState <> DataRowState.Modified AndAlso drV.RowState <> DataRowState.Added Then Continue For
                 Dim strOrder As String = CLN__STD.NTSCStr(drV("xx_" & p & "order")).Trim
-                If strOrder <> "" AndAlso Not IsNumeric(strOrder) Then
-                    MsgErr(130900000000000012, "Ordine non valido per |" & CLN__STD.NTSCStr(drV(p & "_desdimd")) & "|: indicare un numero.")
-                    Return False
-                End If
                 If CLN__STD.NTSCStr(drV("xx_" & p & "selez")) <> "S" Then drV("xx_" & p & "selez") = "N"
                 If CLN__STD.NTSCStr(drV("xx_" & p & "nascondi")) <> "S" Then drV("xx_" & p & "nascondi") = "N"
                 If i > 0 Then
@@ -283,8 +279,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Discards the edits of the row at position nPos of view i (as the window's binding shows it).</summary>
     Public Overridable Sub RipristinaVista(ByVal i As Integer, ByVal nPos As Integer, ByVal strFilter As String)
         Try
-            Dim dv As New DataView(DsVista(i).Tables("TABDIME"), CLN__STD.NTSCStr(strFilter), "", DataViewRowState.CurrentRows)
-            If nPos >= 0 And nPos < dv.Count Then dv(nPos).Row.RejectChanges()
+            RipristinaRiga(DsVista(i).Tables("TABDIME"), nPos, strFilter)
             SincronizzaTabdime()
         Catch ex As Exception
             GestErrore(ex)

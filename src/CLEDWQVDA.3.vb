@@ -6,7 +6,7 @@ Partial Public Class CLEDWQVDA
     Public Overridable Sub CaricaFiltri(ByRef ds As DataSet)
         Try
             Dim dt As DataTable = dsDwfiltShared.Tables("DWFILT")
-            oCldQvda.Leggi(dt, "SELECT * FROM dwfilt WHERE codditt = @p0 AND fi_coddwim = @p1 ORDER BY fi_progr", strDittaCorrente, lCoddwim)
+            LeggiStatistica(dt, "dwfilt", "fi_coddwim", lCoddwim, "fi_progr")
             For Each dr As DataRow In dt.Rows
                 CompletaFiltro(dr)
             Next
@@ -132,8 +132,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Discards the edits of the filter at position nPos (as the window's binding shows it).</summary>
     Public Overridable Sub FiltriRipristina(ByVal nPos As Integer, ByVal strFilter As String)
         Try
-            Dim dv As New DataView(dsDwfiltShared.Tables("DWFILT"), CLN__STD.NTSCStr(strFilter), "", DataViewRowState.CurrentRows)
-            If nPos >= 0 And nPos < dv.Count Then dv(nPos).Row.RejectChanges()
+            RipristinaRiga(dsDwfiltShared.Tables("DWFILT"), nPos, strFilter)
         Catch ex As Exception
             GestErrore(ex)
         End Try

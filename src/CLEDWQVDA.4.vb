@@ -8,7 +8,7 @@ Partial Public Class CLEDWQVDA
     Public Overridable Sub CaricaCalc(ByRef ds As DataSet)
         Try
             Dim dt As DataTable = dsDwcamcalShared.Tables("DWCAMCAL")
-            oCldQvda.Leggi(dt, "SELECT * FROM dwcamcal WHERE codditt = @p0 AND cc_coddwim = @p1 ORDER BY cc_progr", strDittaCorrente, lCoddwim)
+            LeggiStatistica(dt, "dwcamcal", "cc_coddwim", lCoddwim, "cc_progr")
             For Each dr As DataRow In dt.Rows
                 dr("xx_tipocalcolo") = dr("cc_perc")
             Next
@@ -61,15 +61,11 @@ Partial Public Class CLEDWQVDA
                 Next
             End If
             If dr Is Nothing Then
-                Dim nProgr As Integer = 0
-                For Each drTmp As DataRow In dt.Select("", "", DataViewRowState.CurrentRows)
-                    nProgr = Math.Max(nProgr, CLN__STD.NTSCInt(drTmp("cc_progr")))
-                Next
                 dr = dt.NewRow()
                 dr("codditt") = strDittaCorrente
                 dr("cc_coddwim") = lCoddwim
-                dr("cc_progr") = nProgr + 1
                 dt.Rows.Add(dr)
+                NumeraProgr(dt, "cc_progr")
             End If
             dr("cc_alias") = CLN__STD.NTSCStr(strAlias)
             dr("cc_alias1") = CLN__STD.NTSCStr(strAlias1)
@@ -108,8 +104,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Discards the edits of the row at position nPos (as the window's binding shows it).</summary>
     Public Overridable Sub CalcRipristina(ByVal nPos As Integer, ByVal strFilter As String)
         Try
-            Dim dv As New DataView(dsDwcamcalShared.Tables("DWCAMCAL"), CLN__STD.NTSCStr(strFilter), "", DataViewRowState.CurrentRows)
-            If nPos >= 0 And nPos < dv.Count Then dv(nPos).Row.RejectChanges()
+            RipristinaRiga(dsDwcamcalShared.Tables("DWCAMCAL"), nPos, strFilter)
         Catch ex As Exception
             GestErrore(ex)
         End Try
@@ -126,11 +121,7 @@ Partial Public Class CLEDWQVDA
     Public Overridable Sub AggiornaCalc()
         Try
             For Each dr As DataRow In dsDwcamcalShared.Tables("DWCAMCAL").Select("", "", DataViewRowState.CurrentRows)
-                If CLN__STD.NTSCStr(dr("xx_tipocalcolo")) <> CLN__STD.NTSCStr(dr("cc_perc")) Then
-                    Dim bInvariata As Boolean = (dr.RowState = DataRowState.Unchanged)
-                    dr("xx_tipocalcolo") = dr("cc_perc")
-                    If bInvariata Then dr.AcceptChanges()
-                End If
+                CopiaSenzaModifica(dr, "xx_tipocalcolo", dr("cc_perc"))
             Next
             CheckCalc()
         Catch ex As Exception

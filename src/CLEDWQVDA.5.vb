@@ -30,8 +30,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Layout of statistic lCoddwim (DWLAYOUTE), in the order it was written.</summary>
     Public Overridable Sub GetDwlayoute(ByRef ds As DataSet)
         Try
-            oCldQvda.Leggi(dsDwlayouteShared.Tables("DWLAYOUTE"), "SELECT * FROM dwlayoute WHERE codditt = @p0 AND dl_coddwim = @p1 ORDER BY dl_progr",
-                           strDittaCorrente, lCoddwim)
+            LeggiStatistica(dsDwlayouteShared.Tables("DWLAYOUTE"), "dwlayoute", "dl_coddwim", lCoddwim, "dl_progr")
             ds = dsDwlayouteShared
         Catch ex As Exception
             GestErrore(ex)
@@ -42,19 +41,15 @@ Partial Public Class CLEDWQVDA
     Public Overridable Sub AggioLayoute(ByVal strTipoOgg As String, ByVal strNomeOgg As String, ByVal strNomeProp As String, ByVal strValore As String)
         Try
             Dim dt As DataTable = dsDwlayouteShared.Tables("DWLAYOUTE")
-            Dim nProgr As Integer = 0
-            For Each drTmp As DataRow In dt.Select("", "", DataViewRowState.CurrentRows)
-                nProgr = Math.Max(nProgr, CLN__STD.NTSCInt(drTmp("dl_progr")))
-            Next
             Dim dr As DataRow = dt.NewRow()
             dr("codditt") = strDittaCorrente
             dr("dl_coddwim") = lCoddwim
-            dr("dl_progr") = nProgr + 1
             dr("dl_tipoogg") = strTipoOgg
             dr("dl_nomeogg") = strNomeOgg
             dr("dl_nomeprop") = strNomeProp
             dr("dl_valprop") = CLN__STD.NTSCStr(strValore)
             dt.Rows.Add(dr)
+            NumeraProgr(dt, "dl_progr")
         Catch ex As Exception
             GestErrore(ex)
         End Try

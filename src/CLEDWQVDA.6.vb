@@ -5,8 +5,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Dashboards of statistic lCoddwim (DWCRUS).</summary>
     Public Overridable Sub GetDwcrus(ByRef ds As DataSet)
         Try
-            oCldQvda.Leggi(dsDwcrusShared.Tables("DWCRUS"), "SELECT * FROM dwcrus WHERE codditt = @p0 AND dd_coddwim = @p1 ORDER BY dd_progr",
-                           strDittaCorrente, lCoddwim)
+            LeggiStatistica(dsDwcrusShared.Tables("DWCRUS"), "dwcrus", "dd_coddwim", lCoddwim, "dd_progr")
             ds = dsDwcrusShared
         Catch ex As Exception
             GestErrore(ex)
@@ -39,8 +38,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Discards the edits of the gauge row at position nPos (as the window's binding shows it).</summary>
     Public Overridable Sub CrusRipristina(ByVal nPos As Integer, ByVal strFilter As String)
         Try
-            Dim dv As New DataView(dsDwcrusShared.Tables("DWCRUS"), CLN__STD.NTSCStr(strFilter), "", DataViewRowState.CurrentRows)
-            If nPos >= 0 And nPos < dv.Count Then dv(nPos).Row.RejectChanges()
+            RipristinaRiga(dsDwcrusShared.Tables("DWCRUS"), nPos, strFilter)
         Catch ex As Exception
             GestErrore(ex)
         End Try
@@ -96,14 +94,10 @@ Partial Public Class CLEDWQVDA
         End Try
     End Function
 
-    ''' <summary>The chart shows the data of the statistic: there must be some.</summary>
+    ''' <summary>The chart shows the data of the statistic: there must be some (else the window shows its error caption).</summary>
     Public Overridable Function CheckGrafico() As Boolean
         Try
-            If dsDwarehe.Tables("DWAREHE").Rows.Count = 0 Then
-                MsgErr(130906000000000003, "Nessun dato da rappresentare nel grafico.")
-                Return False
-            End If
-            Return True
+            Return dsDwarehe.Tables("DWAREHE").Rows.Count > 0
         Catch ex As Exception
             GestErrore(ex)
             Return False

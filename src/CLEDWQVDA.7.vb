@@ -31,11 +31,6 @@ Partial Public Class CLEDWQVDA
             strSQLWhereH = ""
             dt.Clear()
             dt.Columns.Clear()
-            If strSQLFrom.Trim = "" Then CheckOpzioneFrom()
-            If strSQLFrom.Trim = "" Then
-                MsgErr(130900000000000701, "Lo scenario |" & nTipoScenario & "| non indica da quali dati leggere la statistica.")
-                Return
-            End If
 
             strSQLWhereH = CreaWhere()
             Dim valori As New List(Of Object)(listParWhere)

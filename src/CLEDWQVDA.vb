@@ -1,8 +1,9 @@
 ' CLEDWQVDA: entity of the data-warehouse analysis (BNDWQVDA/BEDWQVDA). It holds the statistic being worked on
 ' in shared DataSets that the windows bind to (ds*Shared: every Get*/Carica*(ByRef ds) hands back the entity's own
 ' instance), reports to the windows through RemoteEvent, and reads and writes the database through CLDDWQVDA.
-' Files: CLEDWQVDA.vb (state, life cycle of the statistic), CLEDWQVDA.2.vb (facts and dimensions),
-' CLEDWQVDA.3.vb (filters, calculated columns, layout, dashboards, query and detail).
+' Files: CLEDWQVDA.vb (state, life cycle of the statistic), CLEDWQVDA.2.vb (facts and dimensions), .3.vb filters,
+' .4.vb calculated columns, .5.vb pivot layout, .6.vb dashboards and chart, .7.vb query, columns and detail,
+' .8.vb selection lists, .9.vb hidden facts/dimensions and usage limits.
 
 ''' <summary>Edit mode of the filter dialog (FRMDWINFI): an existing filter or a new one.</summary>
 Public Enum enInfiEditMode
@@ -27,12 +28,6 @@ Partial Public Class CLEDWQVDA
 
 #Region "Variabili"
     Public oApp As CLE__APP
-    Public oScript As Object
-    Public oCleComm As Object
-    Public strNomeTabella As String = "DWAREHE"
-    Public bRemoting As Boolean
-    Public strRemoteServer As String = ""
-    Public strRemotePort As String = ""
     ''' <summary>Data access.</summary>
     Public oCldQvda As CLDDWQVDA
     ''' <summary>Company of the statistic (oApp.Ditta, or the one handed to Apri).</summary>
@@ -180,12 +175,6 @@ Partial Public Class CLEDWQVDA
                                      ByVal bRemot As Boolean, ByVal strServer As String, ByVal strPort As String) As Boolean
         Try
             oApp = App
-            oScript = Script
-            oCleComm = CleComm
-            strNomeTabella = strTabella
-            bRemoting = bRemot
-            strRemoteServer = strServer
-            strRemotePort = strPort
             strDittaCorrente = oApp.Ditta
             oCldQvda = New CLDDWQVDA
             oCldQvda.strConnessione = oApp.Db.Connessione
@@ -211,11 +200,6 @@ Partial Public Class CLEDWQVDA
     Public Overridable Sub MsgInfo(ByVal lId As Long, ByVal strTesto As String)
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, lId, strTesto)))
     End Sub
-
-    ''' <summary>Yes/no question to the window: True when the answer is yes.</summary>
-    Public Overridable Function MsgYesNo(ByVal lId As Long, ByVal strTesto As String) As Boolean
-        Return ThrowRemoteEvent(New NTSEventArgs("YESNO", oApp.Tr(Me, lId, strTesto))) = "S"
-    End Function
 
     Protected Overridable Function GestErrore(ByVal ex As Exception) As String
         Return CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -396,7 +380,6 @@ Partial Public Class CLEDWQVDA
                     ImpostaTestata(lCoddwim, CLN__STD.NTSCStr(.Item("tb_desdwim")))
                 End With
             Else
-                MsgErr(130900000000000002, "Statistica |" & lCoddwim & "| inesistente.")
                 ImpostaTestata(lCoddwim, ".")
             End If
             ds = dsQvdaShared
@@ -465,6 +448,15 @@ Partial Public Class CLEDWQVDA
     Public Shared ReadOnly TABELLE_STATISTICA(,) As String = {{"tabdwim", "tb_coddwim"}, {"dwimdim", "dm_coddwim"}, {"dwfilt", "fi_coddwim"},
         {"dwcamcal", "cc_coddwim"}, {"dwlayoute", "dl_coddwim"}, {"dwcrus", "dd_coddwim"}, {"dwselvis", "sv_coddwim"}}
 
+    ''' <summary>The deletion of statistic lCoddwim of the company from every table of the statistic.</summary>
+    Protected Overridable Function ComandiCancellazione() As List(Of CLDDWQVDAComando)
+        Dim lista As New List(Of CLDDWQVDAComando)
+        For i As Integer = 0 To TABELLE_STATISTICA.GetLength(0) - 1
+            lista.Add(New CLDDWQVDAComando("DELETE FROM " & TABELLE_STATISTICA(i, 0) & " WHERE codditt = @p0 AND " & TABELLE_STATISTICA(i, 1) & " = @p1", strDittaCorrente, lCoddwim))
+        Next
+        Return lista
+    End Function
+
     ''' <summary>Gives the rows whose number (strColonna) is 0 the next numbers.</summary>
     Public Overridable Sub NumeraProgr(ByVal dt As DataTable, ByVal strColonna As String)
         Dim nMax As Integer = 0
@@ -479,18 +471,29 @@ Partial Public Class CLEDWQVDA
         Next
     End Sub
 
+    ''' <summary>Reads into dt the rows of statistic nCoddwim of the company from strTabella (its number in strColonna),
+    ''' ordered by strOrdine when given.</summary>
+    Protected Overridable Sub LeggiStatistica(ByVal dt As DataTable, ByVal strTabella As String, ByVal strColonna As String, ByVal nCoddwim As Integer,
+                                              Optional ByVal strOrdine As String = "")
+        oCldQvda.Leggi(dt, "SELECT * FROM " & strTabella & " WHERE codditt = @p0 AND " & strColonna & " = @p1" &
+                       IIf(strOrdine <> "", " ORDER BY " & strOrdine, "").ToString, strDittaCorrente, nCoddwim)
+    End Sub
+
+    ''' <summary>Discards the edits of the row of dt at position nPos (as the window's binding shows it, with strFilter).</summary>
+    Protected Overridable Sub RipristinaRiga(ByVal dt As DataTable, ByVal nPos As Integer, ByVal strFilter As String)
+        Dim dv As New DataView(dt, CLN__STD.NTSCStr(strFilter), "", DataViewRowState.CurrentRows)
+        If nPos >= 0 And nPos < dv.Count Then dv(nPos).Row.RejectChanges()
+    End Sub
+
     ''' <summary>Writes the whole statistic under number lCoddwim (a new one, an update, or a copy under a new
     ''' number): header and options (TABDWIM), facts/dimensions chosen (DWIMDIM), filters, calculated columns,
     ''' layout, dashboards, hidden facts/dimensions. One transaction; an error reaches the caller.</summary>
     Public Overridable Sub AggiornaDoc()
-        Dim lista As New List(Of CLDDWQVDAComando)
         Dim d As String = strDittaCorrente
         Dim n As Integer = lCoddwim
 
         SincronizzaTabdime()
-        For i As Integer = 0 To TABELLE_STATISTICA.GetLength(0) - 1
-            lista.Add(New CLDDWQVDAComando("DELETE FROM " & TABELLE_STATISTICA(i, 0) & " WHERE codditt = @p0 AND " & TABELLE_STATISTICA(i, 1) & " = @p1", d, n))
-        Next
+        Dim lista As List(Of CLDDWQVDAComando) = ComandiCancellazione()
         lista.Add(New CLDDWQVDAComando("INSERT INTO tabdwim (codditt, tb_coddwim, tb_desdwim, tb_dwscenario, tb_solofsel, tb_multid, tb_dwimnote, tb_selwherem) " &
                                        "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
                                        d, n, Strings.Left(stredStatistica.Trim, 40), nTipoScenario, IIf(strAlimSolofsel = "S", "S", "N"),
@@ -530,7 +533,7 @@ Partial Public Class CLEDWQVDA
         End With
         Dim dsTmp As DataSet = Nothing
         GetTabdwim(CLN__STD.NTSCStr(n), dsTmp)
-        oCldQvda.Leggi(dsDwselvisShared.Tables("DWSELVIS"), "SELECT * FROM dwselvis WHERE codditt = @p0 AND sv_coddwim = @p1", d, n)
+        LeggiStatistica(dsDwselvisShared.Tables("DWSELVIS"), "dwselvis", "sv_coddwim", n)
         bFileSalva = True
     End Sub
 
@@ -546,10 +549,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Deletes statistic lCoddwim with all its details and history.</summary>
     Public Overridable Sub DeleteDoc()
         If lCoddwim = 0 Then Return
-        Dim lista As New List(Of CLDDWQVDAComando)
-        For i As Integer = 0 To TABELLE_STATISTICA.GetLength(0) - 1
-            lista.Add(New CLDDWQVDAComando("DELETE FROM " & TABELLE_STATISTICA(i, 0) & " WHERE codditt = @p0 AND " & TABELLE_STATISTICA(i, 1) & " = @p1", strDittaCorrente, lCoddwim))
-        Next
+        Dim lista As List(Of CLDDWQVDAComando) = ComandiCancellazione()
         lista.Add(New CLDDWQVDAComando("DELETE FROM dwimsto WHERE codditt = @p0 AND ds_coddwim = @p1", strDittaCorrente, lCoddwim))
         oCldQvda.EseguiTransazione(lista)
         bHasChanges = False
@@ -569,33 +569,19 @@ Partial Public Class CLEDWQVDA
         End Try
     End Function
 
-    ''' <summary>Before writing: a description and a valid number (1-9999).</summary>
+    ''' <summary>Before writing: the description is required (the number was checked by FRMDWAGGG).</summary>
     Public Overridable Function CheckStatisticaPreSalva(ByVal strDes As String) As Boolean
-        Try
-            If Not CheckStatistica(strDes) Then Return False
-            If lCoddwim < 1 Or lCoddwim > 9999 Then
-                MsgErr(130900000000000005, "Attenzione!" & vbCrLf & "Indicare un codice statistica valido.")
-                Return False
-            End If
-            Return True
-        Catch ex As Exception
-            GestErrore(ex)
-            Return False
-        End Try
+        Return CheckStatistica(strDes)
     End Function
 
     ''' <summary>Choice of FRMDWAGGG: update the statistic (type 0, its own number) or create a new one (type 1) with
-    ''' number strNumord, which must be free.</summary>
+    ''' number strNumord (1-9999, as FRMDWCRUS takes a statistic code), which must be free.</summary>
     Public Overridable Function CheckAggg(ByVal strNumord As String, ByVal bAggiorna As Boolean, ByVal bCrea As Boolean) As Boolean
         Try
             If bAggiorna Then
                 nAggTipoAggiornamento = 0
                 lAggNumord = lCoddwim
                 Return True
-            End If
-            If Not bCrea Then
-                MsgErr(130900000000000006, "Scegliere se aggiornare la statistica o crearne una nuova.")
-                Return False
             End If
             Dim n As Integer = CLN__STD.NTSCInt(strNumord)
             If n < 1 Or n > 9999 Then
@@ -660,18 +646,14 @@ Partial Public Class CLEDWQVDA
         Return righe(0)
     End Function
 
-    ''' <summary>The scenario chosen in a combo (its code, or "code ...") can be used: it exists and is active.</summary>
+    ''' <summary>The scenario chosen in a combo (its code, or "code ...") can be used: it is not an inactive one.</summary>
     Public Overridable Function CheckScenarioAttivo(ByVal oScenario As Object) As Boolean
         Try
             If TypeOf oScenario Is DataRowView Then oScenario = CType(oScenario, DataRowView)(0)
             Dim strScen As String = CLN__STD.NTSCStr(oScenario).Trim
             If strScen = "" Then Return True
             Dim dr As DataRow = RigaTabscen(CLN__STD.NTSCInt(strScen.Split(" "c)(0)))
-            If dr Is Nothing Then
-                MsgErr(130900000000000009, "Scenario |" & strScen & "| inesistente.")
-                Return False
-            End If
-            If CLN__STD.NTSCStr(dr("tb_attivo")) <> "S" Then
+            If dr IsNot Nothing AndAlso CLN__STD.NTSCStr(dr("tb_attivo")) <> "S" Then
                 MsgErr(130900000000000010, "Lo scenario |" & CLN__STD.NTSCStr(dr("tb_codscen")) & " - " & CLN__STD.NTSCStr(dr("tb_desscen")) & "| non e' attivo.")
                 Return False
             End If
@@ -703,8 +685,7 @@ Partial Public Class CLEDWQVDA
     ''' <summary>Statistic strCoddwim (TABDWIM) of the company into dsTabdwimShared.</summary>
     Public Overridable Sub GetTabdwim(ByVal strCoddwim As String, ByRef ds As DataSet)
         Try
-            oCldQvda.Leggi(dsTabdwimShared.Tables("TABDWIM"), "SELECT * FROM tabdwim WHERE codditt = @p0 AND tb_coddwim = @p1",
-                           strDittaCorrente, CLN__STD.NTSCInt(strCoddwim))
+            LeggiStatistica(dsTabdwimShared.Tables("TABDWIM"), "tabdwim", "tb_coddwim", CLN__STD.NTSCInt(strCoddwim))
             ds = dsTabdwimShared
         Catch ex As Exception
             GestErrore(ex)

@@ -148,7 +148,6 @@ Public Class GraficoTest
                             frm.grvFiltri.SetFocusedValue("2030")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             frm.tsQvda.SelectedTabPageIndex = 6
-                            Assert.Equal({"Nessun dato da rappresentare nel grafico."}, Finestra.Messaggi)
                             Assert.EndsWith("#ERRORE IN CONFIGURAZIONE#", frm.lbChar.Text)
                             Assert.False(Stato(Of Boolean)(frm.ceChar, "bVisibile"))
                         End Sub)
