@@ -11,9 +11,7 @@ Namespace DevExpress.XtraBars
     End Enum
 
     Public Enum BarItemPaintStyle
-        Standard
         CaptionInMenu
-        CaptionGlyph
     End Enum
 
     Public Enum BarButtonStyle
@@ -29,12 +27,6 @@ Namespace DevExpress.XtraBars
 
     Public Class ItemClickEventArgs
         Inherits EventArgs
-
-        Public Sub New(ByVal item As BarItem)
-            Me.Item = item
-        End Sub
-
-        Public ReadOnly Property Item As BarItem
     End Class
 
     Public Class BarShortcut
@@ -60,17 +52,13 @@ Namespace DevExpress.XtraBars
             Me.BeginGroup = beginGroup
         End Sub
 
-        ' The designer's long form; the last flag is kept but not used by this stand-in.
+        ' The designer's long form; its user defines and last flag are not used by this stand-in.
         Public Sub New(ByVal userDefines As BarLinkUserDefines, ByVal beginGroup As Boolean, ByVal item As BarItem, ByVal flag As Boolean)
             Me.New(item, beginGroup)
-            Me.UserDefines = userDefines
-            Me.Flag = flag
         End Sub
 
         Public ReadOnly Property Item As BarItem
         Public ReadOnly Property BeginGroup As Boolean
-        Public ReadOnly Property UserDefines As BarLinkUserDefines
-        Public ReadOnly Property Flag As Boolean
     End Class
 
     ' The strip at the top of the form; its manager docks it in the first dock control.
@@ -87,9 +75,9 @@ Namespace DevExpress.XtraBars
         Private _glyph As Image
         Private _enabled As Boolean = True
         Private _visible As Boolean = True
-        Private _paintStyle As BarItemPaintStyle = BarItemPaintStyle.Standard
         Private _shortcut As BarShortcut
         Private _toolTip As String = ""
+        Private _glyphPath As String = ""
 
         Public Property Id As Integer
         Public Property Name As String = ""
@@ -134,15 +122,9 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
+        ' CaptionInMenu, the only style the designers set, is how the strip items show anyway: the caption in menus,
+        ' the image alone on a toolbar.
         Public Overridable Property PaintStyle As BarItemPaintStyle
-            Get
-                Return _paintStyle
-            End Get
-            Set(ByVal value As BarItemPaintStyle)
-                _paintStyle = value
-                UpdateStripItems()
-            End Set
-        End Property
 
         Public Overridable Property ItemShortcut As BarShortcut
             Get
@@ -151,6 +133,18 @@ Namespace DevExpress.XtraBars
             Set(ByVal value As BarShortcut)
                 _shortcut = value
                 UpdateStripItems()
+            End Set
+        End Property
+
+        ' The host's items' image file: setting it loads the image (a missing file throws, as Image.FromFile does);
+        ' an empty path keeps the current image.
+        Public Overridable Property GlyphPath As String
+            Get
+                Return _glyphPath
+            End Get
+            Set(ByVal value As String)
+                _glyphPath = value
+                If Not String.IsNullOrEmpty(value) Then Glyph = Image.FromFile(value)
             End Set
         End Property
 
@@ -169,7 +163,7 @@ Namespace DevExpress.XtraBars
         Public Overridable Sub PerformClick()
             If Not Enabled OrElse Not Visible Then Return
             ToggleOnClick()
-            OnItemClick(New ItemClickEventArgs(Me))
+            OnItemClick(New ItemClickEventArgs)
         End Sub
 
         Protected Overridable Sub ToggleOnClick()
@@ -215,8 +209,6 @@ Namespace DevExpress.XtraBars
                 mi.ShortcutKeyDisplayString = If(ItemShortcut Is Nothing, Nothing, ItemShortcut.ToString())
             ElseIf Glyph Is Nothing Then
                 si.DisplayStyle = ToolStripItemDisplayStyle.Text
-            ElseIf PaintStyle = BarItemPaintStyle.CaptionGlyph Then
-                si.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
             Else
                 si.DisplayStyle = ToolStripItemDisplayStyle.Image
             End If
@@ -280,7 +272,7 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Protected Overrides Sub OnDownChanged()
-            RaiseEvent CheckedChanged(Me, New ItemClickEventArgs(Me))
+            RaiseEvent CheckedChanged(Me, New ItemClickEventArgs)
         End Sub
     End Class
 
@@ -324,47 +316,15 @@ End Namespace
 
 Namespace SytaVan
 
-    Friend Module NTSBarGlyph
-        ' The image at path, or the current one when path is empty (a missing file throws, as Image.FromFile does).
-        Function Load(ByVal path As String, ByVal current As Image) As Image
-            If String.IsNullOrEmpty(path) Then Return current
-            Return Image.FromFile(path)
-        End Function
-    End Module
-
     Public Class NTSBarButtonItem
         Inherits DevExpress.XtraBars.BarBaseButtonItem
-
-        Private _glyphPath As String = ""
-
-        Public Overridable Property GlyphPath As String
-            Get
-                Return _glyphPath
-            End Get
-            Set(ByVal value As String)
-                _glyphPath = value
-                Glyph = NTSBarGlyph.Load(value, Glyph)
-            End Set
-        End Property
     End Class
 
     ' A menu item; it toggles Checked on click only when NTSIsCheckBox is True.
     Public Class NTSBarMenuItem
         Inherits DevExpress.XtraBars.BarCheckItem
 
-        Private _glyphPath As String = ""
-
         Public Overridable Property NTSIsCheckBox As Boolean = True
-
-        Public Overridable Property GlyphPath As String
-            Get
-                Return _glyphPath
-            End Get
-            Set(ByVal value As String)
-                _glyphPath = value
-                Glyph = NTSBarGlyph.Load(value, Glyph)
-            End Set
-        End Property
 
         Protected Overrides Sub ToggleOnClick()
             If NTSIsCheckBox Then MyBase.ToggleOnClick()
@@ -375,19 +335,7 @@ Namespace SytaVan
     Public Class NTSBarSubItem
         Inherits DevExpress.XtraBars.BarItem
 
-        Private _glyphPath As String = ""
-
         Public ReadOnly Property LinksPersistInfo As New List(Of DevExpress.XtraBars.LinkPersistInfo)
-
-        Public Overridable Property GlyphPath As String
-            Get
-                Return _glyphPath
-            End Get
-            Set(ByVal value As String)
-                _glyphPath = value
-                Glyph = NTSBarGlyph.Load(value, Glyph)
-            End Set
-        End Property
 
         Protected Friend Overrides Function CreateStripItem(ByVal inMenu As Boolean) As ToolStripItem
             Dim si As ToolStripDropDownItem

@@ -125,9 +125,6 @@ Namespace SytaVan
         End Sub
 #End Region
 
-#Region "Image, print and export"
-#End Region
-
 #Region "Drawing"
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)

@@ -5,7 +5,6 @@ Imports System.Drawing.Drawing2D
 
 Namespace DevExpress.Utils
     Public Enum DefaultBoolean
-        [True]
         [False]
         [Default]
     End Enum
@@ -26,7 +25,6 @@ Namespace DevExpress.Utils
     Public Class AppearanceOptions
         Public Property UseBackColor As Boolean
         Public Property UseForeColor As Boolean
-        Public Property UseFont As Boolean
         Public Property UseImage As Boolean
         Public Property UseTextOptions As Boolean
     End Class
@@ -40,7 +38,6 @@ Namespace DevExpress.Utils
     Public Class AppearanceObject
         Public Property BackColor As Color = Color.Empty
         Public Property ForeColor As Color = Color.Empty
-        Public Property Font As Font
         Public Property Image As Image
         Public Property GradientMode As LinearGradientMode
         Public ReadOnly Property Options As New AppearanceOptions
@@ -50,16 +47,12 @@ End Namespace
 
 Namespace DevExpress.LookAndFeel
     Public Enum LookAndFeelStyle
-        Flat
         UltraFlat
-        Style3D
-        Office2003
-        Skin
     End Enum
 
     ''' <summary>The drawing style a panel asks for (kept as set; the Windows Forms look is used).</summary>
     Public Class UserLookAndFeel
-        Public Property Style As LookAndFeelStyle = LookAndFeelStyle.Skin
+        Public Property Style As LookAndFeelStyle
         Public Property UseDefaultLookAndFeel As Boolean = True
     End Class
 End Namespace
@@ -73,39 +66,29 @@ End Namespace
 
 Namespace DevExpress.XtraEditors.Controls
     Public Enum BorderStyles
-        [Default]
         NoBorder
-        Simple
-        Flat
-        Style3D
     End Enum
 
     Public Enum ButtonPredefines
-        Glyph
         Combo
-        Ellipsis
     End Enum
 
     Public Enum CheckStyles
-        Standard
         Radio
     End Enum
 
     Public Enum TextEditStyles
         Standard
         DisableTextEditor
-        HideTextEditor
     End Enum
 
-    ''' <summary>A button drawn in an editor (the drop-down arrow of a combo).</summary>
+    ''' <summary>A button of an editor (the drop-down arrow of a combo), as the designers list it: the Windows Forms
+    ''' editors draw their own, so its kind is not kept.</summary>
     Public Class EditorButton
-        Public Property Kind As ButtonPredefines
-
         Public Sub New()
         End Sub
 
         Public Sub New(ByVal kind As ButtonPredefines)
-            Me.Kind = kind
         End Sub
     End Class
 End Namespace

@@ -10,14 +10,6 @@ Imports DevExpress.XtraEditors.Controls
 Namespace DevExpress.XtraTab
     Public Class TabPageChangedEventArgs
         Inherits EventArgs
-
-        Public ReadOnly Property PrevPage As XtraTabPage
-        Public ReadOnly Property Page As XtraTabPage
-
-        Public Sub New(ByVal prevPage As XtraTabPage, ByVal page As XtraTabPage)
-            Me.PrevPage = prevPage
-            Me.Page = page
-        End Sub
     End Class
 
     Public Class XtraTabPage
@@ -28,8 +20,6 @@ Namespace DevExpress.XtraTab
     Public Class XtraTabControl
         Inherits TabControl
         Implements ISupportInitialize
-
-        Private m_pagLasciata As XtraTabPage
 
         Public Event SelectedPageChanged(ByVal sender As Object, ByVal e As TabPageChangedEventArgs)
 
@@ -51,15 +41,9 @@ Namespace DevExpress.XtraTab
             End Set
         End Property
 
-        Protected Overrides Sub OnDeselecting(ByVal e As TabControlCancelEventArgs)
-            MyBase.OnDeselecting(e)
-            m_pagLasciata = TryCast(e.TabPage, XtraTabPage)
-        End Sub
-
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(m_pagLasciata, SelectedTabPage))
-            m_pagLasciata = Nothing
+            RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs)
         End Sub
 
         Public Overridable Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -78,13 +62,7 @@ Namespace SytaVan
     ''' <summary>Gives a control the parts of a designer-set appearance that its Options mark as used.</summary>
     Friend Module NTSAppearance
         Friend Sub Applica(ByVal ctl As Control, ByVal app As AppearanceObject)
-            If app.Options.UseBackColor Then
-                Try
-                    ctl.BackColor = app.BackColor
-                Catch ex As ArgumentException
-                    ' This control cannot draw a transparent background: it keeps its own colour.
-                End Try
-            End If
+            If app.Options.UseBackColor Then ctl.BackColor = app.BackColor
             Dim txt As TextBox = TryCast(ctl, TextBox)
             If app.Options.UseTextOptions AndAlso txt IsNot Nothing Then
                 Select Case app.TextOptions.HAlignment
@@ -165,7 +143,7 @@ Namespace SytaVan
                 Return CType(m_ctlOwner, ComboBox).MaxDropDownItems
             End Get
             Set(ByVal value As Integer)
-                CType(m_ctlOwner, ComboBox).MaxDropDownItems = Math.Max(1, Math.Min(100, value))
+                CType(m_ctlOwner, ComboBox).MaxDropDownItems = value
             End Set
         End Property
     End Class
@@ -373,7 +351,7 @@ Namespace SytaVan
     End Class
 
     ''' <summary>
-    ''' A combo filled from a DataTable (or DataView): each row shows its DisplayMember column and carries its ValueMember
+    ''' A combo filled from a DataTable: each row shows its DisplayMember column and carries its ValueMember
     ''' column. Rows added to or removed from the table show up at once. A new DataSource starts with nothing selected.
     ''' </summary>
     Public Class NTSComboBox
@@ -404,12 +382,10 @@ Namespace SytaVan
             Set(ByVal value As Object)
                 StaccaDati()
                 m_oDataSource = value
-                If TypeOf value Is DataTable Then
+                If value IsNot Nothing Then
                     m_dvDati = New DataView(CType(value, DataTable))
-                Else
-                    m_dvDati = TryCast(value, DataView)
+                    AddHandler m_dvDati.ListChanged, AddressOf Dati_ListChanged
                 End If
-                If m_dvDati IsNot Nothing Then AddHandler m_dvDati.ListChanged, AddressOf Dati_ListChanged
                 Riempi(-1)
             End Set
         End Property
@@ -478,7 +454,7 @@ Namespace SytaVan
         Private Sub StaccaDati()
             If m_dvDati Is Nothing Then Return
             RemoveHandler m_dvDati.ListChanged, AddressOf Dati_ListChanged
-            If m_dvDati IsNot m_oDataSource Then m_dvDati.Dispose()
+            m_dvDati.Dispose()
             m_dvDati = Nothing
         End Sub
 
@@ -549,25 +525,12 @@ Namespace SytaVan
         Inherits Panel
         Implements ISupportInitialize
 
-        Private m_nBordo As BorderStyles = BorderStyles.Default
-
         Public ReadOnly Property Appearance As New AppearanceObject
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
         Public Property NTSActiveTrasparency As Boolean
 
+        ''' <summary>NoBorder, the only style the designers set, is the panel's own look: no border.</summary>
         Public Shadows Property BorderStyle As BorderStyles
-            Get
-                Return m_nBordo
-            End Get
-            Set(ByVal value As BorderStyles)
-                m_nBordo = value
-                Select Case value
-                    Case BorderStyles.Simple, BorderStyles.Flat : MyBase.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-                    Case BorderStyles.Style3D : MyBase.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-                    Case Else : MyBase.BorderStyle = System.Windows.Forms.BorderStyle.None
-                End Select
-            End Set
-        End Property
 
         Public Overridable Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

@@ -95,7 +95,7 @@ Namespace SytaVan
 
         ''' <summary>Font size of the gauge's texts.</summary>
         Public Overridable Sub FontSize(ByVal nSize As Integer)
-            If nSize > 0 Then nFontSize = nSize
+            nFontSize = nSize
             Invalidate()
         End Sub
 
@@ -103,9 +103,6 @@ Namespace SytaVan
             If lbValue IsNot Nothing Then lbValue.Text = TestoValore(dValore)
             Invalidate()
         End Sub
-#End Region
-
-#Region "Print and export (later issue)"
 #End Region
 
 #Region "Selection"

@@ -164,7 +164,6 @@ End Namespace
 
 Namespace DevExpress.XtraGrid.Views.Base
     Public Enum ShowFilterPanelMode
-        [Default]
         Never
     End Enum
 
@@ -243,7 +242,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
     End Enum
 
     Public Enum NewItemRowPosition
-        None
         Bottom
     End Enum
 
@@ -638,7 +636,6 @@ Namespace DevExpress.XtraGrid.Columns
 
     ''' <summary>A column of a GridView: the field it shows, its header, place, width and editor.</summary>
     Public Class GridColumn
-        Private m_oView As GridView
         Private m_strCaption As String = ""
         Private m_strFieldName As String = ""
         Private m_strName As String = ""
@@ -652,14 +649,7 @@ Namespace DevExpress.XtraGrid.Columns
         End Sub
 
         ''' <summary>The view whose Columns hold the column.</summary>
-        Public Property View As GridView
-            Get
-                Return m_oView
-            End Get
-            Friend Set(ByVal value As GridView)
-                m_oView = value
-            End Set
-        End Property
+        Friend Property View As GridView
 
         Public Property Caption As String
             Get
@@ -746,7 +736,7 @@ Namespace DevExpress.XtraGrid.Columns
 
         ''' <summary>Tells the view to show a change (bRecreate: the editor changed).</summary>
         Protected Friend Sub NotifyChanged(ByVal bRecreate As Boolean)
-            If m_oView IsNot Nothing Then m_oView.RefreshColumn(Me, bRecreate)
+            If View IsNot Nothing Then View.RefreshColumn(Me, bRecreate)
         End Sub
 
         Friend Function CreateGridViewColumn() As DataGridViewColumn
@@ -760,7 +750,6 @@ Namespace DevExpress.XtraGrid.Columns
             With AppearanceCell
                 If .Options.UseBackColor AndAlso Not .BackColor.IsEmpty Then style.BackColor = .BackColor
                 If .Options.UseForeColor AndAlso Not .ForeColor.IsEmpty Then style.ForeColor = .ForeColor
-                If .Options.UseFont AndAlso .Font IsNot Nothing Then style.Font = .Font
                 If .Options.UseTextOptions Then
                     If .TextOptions.WordWrap <> WordWrap.Default Then
                         style.WrapMode = If(.TextOptions.WordWrap = WordWrap.Wrap, DataGridViewTriState.True, DataGridViewTriState.False)
@@ -1202,7 +1191,6 @@ Namespace SytaVan
         Inherits GridView
 
         Private m_bColumnSortFilter As Boolean
-        Private m_strNome As String = ""
 
         Public Event NTSBeforeRowUpdate(ByVal sender As Object, ByVal e As RowAllowEventArgs)
         Public Event NTSFocusedRowChanged(ByVal sender As Object, ByVal e As FocusedRowChangedEventArgs)
@@ -1218,9 +1206,8 @@ Namespace SytaVan
         ''' <summary>The context menu of the grid (kept, not shown).</summary>
         Public Property NTSMenuContext As Object
 
-        ''' <summary>Names the grid; the name is the title of its messages.</summary>
+        ''' <summary>Names the grid for the host's messages; the messages here carry the program's title.</summary>
         Public Overridable Sub NTSSetParam(ByVal oMenu As Object, ByVal strNome As String)
-            m_strNome = strNome
         End Sub
 
         ''' <summary>Lets the user sort the rows by any column.</summary>

@@ -1,5 +1,5 @@
 ' Stand-in for the host program that loads this module: the base form FRM__CHIL, the application CLE__APP (oApp),
-' the menu CLE__MENU (oMenu), the call parameters CLE__CLDP, the shared functions CLN__STD and the look-up NTSZOOM.
+' the menu CLE__MENU (oMenu), the call parameters CLE__CLDP and the shared functions CLN__STD.
 ' Only what the module calls, done plainly: settings kept in files of this machine, message boxes that really ask
 ' (a test may answer them through CLE__APP.Risposta), forms of this module opened by name.
 ' The module licence bits (ModuliDittaDitt, ModuliExtDittaDitt, ModuliSupDittaDitt) always answer 0.
@@ -104,7 +104,6 @@ Namespace SytaVan
 
         ''' <summary>A message box of the host (the controls' own questions come here too).</summary>
         Public Shared Function Mostra(ByVal strTesto As String, ByVal bottoni As MessageBoxButtons, ByVal icona As MessageBoxIcon) As DialogResult
-            If Corrente Is Nothing Then Return MessageBox.Show(strTesto, "", bottoni, icona)
             Return Corrente.Chiedi(strTesto, bottoni, icona, MessageBoxDefaultButton.Button1)
         End Function
 
@@ -241,11 +240,7 @@ Namespace SytaVan
 
         Public Shared Function TrovaForm(ByVal strNome As String) As Type
             For Each a As Assembly In AppDomain.CurrentDomain.GetAssemblies()
-                Dim t As Type = Nothing
-                Try
-                    t = a.GetType("SytaVan." & strNome, False, True)
-                Catch
-                End Try
+                Dim t As Type = a.GetType("SytaVan." & strNome, False, True)
                 If t IsNot Nothing AndAlso GetType(FRM__CHIL).IsAssignableFrom(t) Then Return t
             Next
             Return Nothing
@@ -465,17 +460,14 @@ Namespace SytaVan
         End Function
 
         Public Function UserIsAdmin(ByVal strGruppo As String) As Boolean
-            Return CLE__APP.Corrente IsNot Nothing AndAlso CLE__APP.Corrente.GruppiAdmin.Contains(NTSCStr(strGruppo).Trim(), StringComparer.OrdinalIgnoreCase)
+            Return CLE__APP.Corrente.GruppiAdmin.Contains(NTSCStr(strGruppo).Trim(), StringComparer.OrdinalIgnoreCase)
         End Function
 
         ''' <summary>Writes the error to the log and, when asked, shows it. Returns the error's text.</summary>
         Public Function GestError(ByVal ex As Exception, ByVal oSender As Object, Optional ByVal strMsg As String = "", Optional ByVal strInfo As String = "",
                                   Optional ByVal strLogFile As String = "", Optional ByVal bMostra As Boolean = True) As String
             Dim strTesto As String = If(strMsg <> "", strMsg & vbCrLf, "") & ex.Message
-            Try
-                If NTSCStr(strLogFile) <> "" Then File.AppendAllText(strLogFile, Now.ToString("s") & " " & If(oSender Is Nothing, "", oSender.GetType().Name) & ": " & ex.ToString() & vbLf)
-            Catch
-            End Try
+            If NTSCStr(strLogFile) <> "" Then File.AppendAllText(strLogFile, Now.ToString("s") & " " & If(oSender Is Nothing, "", oSender.GetType().Name) & ": " & ex.ToString() & vbLf)
             If bMostra Then
                 CLE__APP.Mostra(strTesto, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If

@@ -151,12 +151,6 @@ Namespace SytaVan
             DocumentName = strNome
         End Sub
 
-        Public ReadOnly Property NumeroPagine As Integer
-            Get
-                Return listPagine.Count
-            End Get
-        End Property
-
         Private ReadOnly Property AltezzaTesta As Single
             Get
                 Return If(Intestazione.Any(Function(s) NTSCStr(s) <> ""), CORPO * 2.5F, 0)
@@ -329,7 +323,7 @@ Namespace SytaVan
         ''' Where no printer is installed the pages go to a PDF file in AscDir, and the user is told its name.</summary>
         Public Sub Stampa(ByVal nDestin As Integer, ByVal strNomeStampante As String)
             If PrinterSettings.InstalledPrinters.Count = 0 Then
-                Dim strFile As String = Path.Combine(If(CLE__APP.Corrente IsNot Nothing, CLE__APP.Corrente.AscDir, Path.GetTempPath()), DocumentName & ".pdf")
+                Dim strFile As String = Path.Combine(CLE__APP.Corrente.AscDir, DocumentName & ".pdf")
                 SalvaPdf(strFile)
                 CLE__APP.Mostra("Nessuna stampante installata: la stampa e' stata scritta nel file |" & strFile & "|.", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -398,7 +392,7 @@ Namespace SytaVan
         ''' <summary>Opens the written file with the program the desktop gives it, when asked: not in a batch run, and on
         ''' Linux only where xdg-open is there.</summary>
         Public Sub Apri(ByVal strFile As String, ByVal bApri As Boolean)
-            If Not bApri OrElse (CLE__APP.Corrente IsNot Nothing AndAlso CLE__APP.Corrente.Batch) Then Return
+            If Not bApri OrElse CLE__APP.Corrente.Batch Then Return
             If Environment.OSVersion.Platform = PlatformID.Win32NT Then
                 Process.Start(strFile)
             ElseIf File.Exists("/usr/bin/xdg-open") Then
@@ -621,6 +615,25 @@ Namespace SytaVan
                 doc.SalvaPdf(strFile)
             End Using
         End Sub
+
+        ''' <summary>A control's picture at its size: its background colour (when bSfondo), then what disegna draws.</summary>
+        Public Function Fotografia(ByVal ctl As Control, ByVal bSfondo As Boolean, ByVal disegna As Action(Of Graphics, Rectangle)) As Image
+            Dim bmp As New Bitmap(Math.Max(1, ctl.Width), Math.Max(1, ctl.Height))
+            Using g As Graphics = Graphics.FromImage(bmp)
+                If bSfondo Then g.Clear(ctl.BackColor)
+                disegna(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            End Using
+            Return bmp
+        End Function
+
+        ''' <summary>Writes the picture img with scrivi (ScriviPdfImmagine, ScriviExcelImmagine, ScriviHtmlImmagine), then
+        ''' opens the file when asked.</summary>
+        Public Sub EsportaImmagine(ByVal img As Image, ByVal strFile As String, ByVal bApri As Boolean, ByVal scrivi As Action(Of Image, String))
+            Using img
+                scrivi(img, strFile)
+            End Using
+            Apri(strFile, bApri)
+        End Sub
     End Module
 #End Region
 
@@ -715,39 +728,23 @@ Namespace SytaVan
     Partial Public Class NTSXXCHAR
         ''' <summary>The chart as an image of the control's size; bSfondo draws the background colour (else transparent).</summary>
         Public Overridable Sub NTSExportImageStream(ByRef img As Image, ByVal bSfondo As Boolean)
-            Dim bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height))
-            Using g As Graphics = Graphics.FromImage(bmp)
-                If bSfondo Then g.Clear(BackColor)
-                Disegna(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
-            End Using
-            img = bmp
+            img = Fotografia(Me, bSfondo, AddressOf Disegna)
         End Sub
 
         Private Function Immagine() As Image
-            Dim img As Image = Nothing
-            NTSExportImageStream(img, True)
-            Return img
+            Return Fotografia(Me, True, AddressOf Disegna)
         End Function
 
         Public Overridable Sub NTSExportPdf(ByVal strFile As String, ByVal bApri As Boolean)
-            Using img As Image = Immagine()
-                ScriviPdfImmagine(img, If(Name <> "", Name, "Grafico"), strFile)
-            End Using
-            Apri(strFile, bApri)
+            EsportaImmagine(Immagine(), strFile, bApri, Sub(img, f) ScriviPdfImmagine(img, If(Name <> "", Name, "Grafico"), f))
         End Sub
 
         Public Overridable Sub NTSExportXls(ByVal strFile As String, ByVal bApri As Boolean)
-            Using img As Image = Immagine()
-                ScriviExcelImmagine(img, strFile)
-            End Using
-            Apri(strFile, bApri)
+            EsportaImmagine(Immagine(), strFile, bApri, AddressOf ScriviExcelImmagine)
         End Sub
 
         Public Overridable Sub NTSExportHtml(ByVal strFile As String, ByVal bApri As Boolean)
-            Using img As Image = Immagine()
-                ScriviHtmlImmagine(img, strFile)
-            End Using
-            Apri(strFile, bApri)
+            EsportaImmagine(Immagine(), strFile, bApri, AddressOf ScriviHtmlImmagine)
         End Sub
 
         ''' <summary>Prints the chart (nDestin 0 preview, 1 printer) with the headers, footers and printer set.</summary>
@@ -764,33 +761,19 @@ Namespace SytaVan
     Partial Public Class NTSXXCRUS
         ''' <summary>The gauge as drawn, at the control's size.</summary>
         Private Function Immagine() As Image
-            Dim bmp As New Bitmap(Math.Max(1, Width), Math.Max(1, Height))
-            Using g As Graphics = Graphics.FromImage(bmp)
-                g.Clear(BackColor)
-                Disegna(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
-            End Using
-            Return bmp
+            Return Fotografia(Me, True, AddressOf Disegna)
         End Function
 
         Public Overridable Sub NTSExportPdf(ByVal strFile As String, ByVal bApri As Boolean)
-            Using img As Image = Immagine()
-                ScriviPdfImmagine(img, If(Name <> "", Name, "Cruscotto"), strFile)
-            End Using
-            Apri(strFile, bApri)
+            EsportaImmagine(Immagine(), strFile, bApri, Sub(img, f) ScriviPdfImmagine(img, If(Name <> "", Name, "Cruscotto"), f))
         End Sub
 
         Public Overridable Sub NTSExportXls(ByVal strFile As String, ByVal bApri As Boolean)
-            Using img As Image = Immagine()
-                ScriviExcelImmagine(img, strFile)
-            End Using
-            Apri(strFile, bApri)
+            EsportaImmagine(Immagine(), strFile, bApri, AddressOf ScriviExcelImmagine)
         End Sub
 
         Public Overridable Sub NTSExportHtml(ByVal strFile As String, ByVal bApri As Boolean)
-            Using img As Image = Immagine()
-                ScriviHtmlImmagine(img, strFile)
-            End Using
-            Apri(strFile, bApri)
+            EsportaImmagine(Immagine(), strFile, bApri, AddressOf ScriviHtmlImmagine)
         End Sub
 
         Public Overridable Sub NTSPrint(ByVal nDestin As Integer)

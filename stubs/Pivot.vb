@@ -572,9 +572,6 @@ Namespace SytaVan
         End Sub
 #End Region
 
-#Region "Print and export (later issue)"
-#End Region
-
 #Region "Computation"
         Protected Overridable Function CercaCampo(ByVal strName As String) As Campo
             Dim c As Campo = listPivot.FirstOrDefault(Function(x) String.Equals(x.Name, strName, StringComparison.OrdinalIgnoreCase))
@@ -1187,13 +1184,7 @@ Namespace SytaVan
                 Dim pn As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
                 Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
                 Dim annulla As New Button With {.Text = "Annulla", .DialogResult = DialogResult.Cancel}
-                Dim tutti As New Button With {.Text = "Tutti"}
-                AddHandler tutti.Click, Sub()
-                                            For i As Integer = 0 To lista.Items.Count - 1
-                                                lista.SetItemChecked(i, True)
-                                            Next
-                                        End Sub
-                pn.Controls.AddRange(New Control() {annulla, ok, tutti})
+                pn.Controls.AddRange(New Control() {annulla, ok})
                 frm.Controls.Add(lista)
                 frm.Controls.Add(pn)
                 frm.AcceptButton = ok
