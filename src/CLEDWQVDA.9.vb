@@ -29,6 +29,12 @@ Partial Public Class CLEDWQVDA
                 Next
             Next
             SincronizzaTabdime()
+            If Not bNascondi Then
+                'anche quelle che le viste non mostrano mentre le impostazioni sono applicate
+                For Each dr As DataRow In dsTabdimeShared.Tables("TABDIME").Rows
+                    If dr.RowState <> DataRowState.Deleted Then CopiaSeDiverso(dr, "xx_nascondi", "N")
+                Next
+            End If
         Catch ex As Exception
             GestErrore(ex)
         End Try
@@ -47,11 +53,9 @@ Partial Public Class CLEDWQVDA
     ''' <summary>The hide settings are removed: every fact/dimension shows again (the window reloads the views).</summary>
     Public Overridable Sub ResettaImpostazioniVisFactDim()
         Try
-            SincronizzaTabdime()
+            'viste e TABDIME insieme: ricaricando le viste, SincronizzaTabdime ricopierebbe in TABDIME i loro xx_*nascondi
+            ImpostaNascondi(False)
             bApplicaVisFactDim = False
-            For Each dr As DataRow In dsTabdimeShared.Tables("TABDIME").Rows
-                If dr.RowState <> DataRowState.Deleted Then CopiaSeDiverso(dr, "xx_nascondi", "N")
-            Next
             For Each dr As DataRow In dsDwselvisShared.Tables("DWSELVIS").Rows
                 If dr.RowState <> DataRowState.Deleted Then dr.Delete()
             Next

@@ -20,6 +20,7 @@ Partial Class FRMDWESCL
     Public WithEvents pnPulsanti As SytaVan.NTSPanel
     Public WithEvents cmdOk As SytaVan.NTSButton
     Public WithEvents cmdAnnulla As SytaVan.NTSButton
+    Public WithEvents cmdNuovo As SytaVan.NTSButton
     Public WithEvents cmdElimina As SytaVan.NTSButton
 
     Public Overridable Sub InitializeComponent()
@@ -31,6 +32,7 @@ Partial Class FRMDWESCL
         Me.pnPulsanti = New SytaVan.NTSPanel
         Me.cmdOk = New SytaVan.NTSButton
         Me.cmdAnnulla = New SytaVan.NTSButton
+        Me.cmdNuovo = New SytaVan.NTSButton
         Me.cmdElimina = New SytaVan.NTSButton
         CType(Me.grEscl, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.grvEscl, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -113,6 +115,7 @@ Partial Class FRMDWESCL
         Me.pnPulsanti.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.pnPulsanti.Controls.Add(Me.cmdOk)
         Me.pnPulsanti.Controls.Add(Me.cmdAnnulla)
+        Me.pnPulsanti.Controls.Add(Me.cmdNuovo)
         Me.pnPulsanti.Controls.Add(Me.cmdElimina)
         Me.pnPulsanti.Dock = System.Windows.Forms.DockStyle.Right
         Me.pnPulsanti.Location = New System.Drawing.Point(420, 0)
@@ -139,13 +142,22 @@ Partial Class FRMDWESCL
         Me.cmdAnnulla.TabIndex = 1
         Me.cmdAnnulla.Text = "&Annulla"
         '
+        'cmdNuovo
+        '
+        Me.cmdNuovo.ImageText = ""
+        Me.cmdNuovo.Location = New System.Drawing.Point(6, 84)
+        Me.cmdNuovo.Name = "cmdNuovo"
+        Me.cmdNuovo.Size = New System.Drawing.Size(120, 26)
+        Me.cmdNuovo.TabIndex = 2
+        Me.cmdNuovo.Text = "&Nuova riga"
+        '
         'cmdElimina
         '
         Me.cmdElimina.ImageText = ""
-        Me.cmdElimina.Location = New System.Drawing.Point(6, 84)
+        Me.cmdElimina.Location = New System.Drawing.Point(6, 116)
         Me.cmdElimina.Name = "cmdElimina"
         Me.cmdElimina.Size = New System.Drawing.Size(120, 26)
-        Me.cmdElimina.TabIndex = 2
+        Me.cmdElimina.TabIndex = 3
         Me.cmdElimina.Text = "&Elimina riga"
         '
         'FRMDWESCL

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Limitations of the extended view (DWESCL): one row per user (dw_opnome) or role (dw_ruolo); dw_escludi "S"
 ''' takes the extended view away from them (FRMDWQVDA_Load). The rows are the entity's (GetLimitazioni) and are
-''' written all together on Ok (SalvaLimitazioni).
+''' written all together on Ok (SalvaLimitazioni). Rows are added with "Nuova riga" and removed with "Elimina riga".
 ''' </summary>
 Partial Public Class FRMDWESCL
 
@@ -72,7 +72,7 @@ Partial Public Class FRMDWESCL
     Public Overridable Sub cmdOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         Try
             ValidaLastControl()
-            dcEscl.EndEdit()
+            If grvEscl.NTSSalvaRigaCorrente(dcEscl, False, False) = Windows.Forms.DialogResult.Cancel Then Exit Sub
             If Not oCleQvda.SalvaLimitazioni() Then Exit Sub
             bEsclAnnullato = False
             Me.Close()
@@ -92,10 +92,17 @@ Partial Public Class FRMDWESCL
         End Try
     End Sub
 
+    Public Overridable Sub cmdNuovo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNuovo.Click
+        Try
+            grvEscl.NTSNuovo("dw_opnome")
+        Catch ex As Exception
+            CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
     Public Overridable Sub cmdElimina_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdElimina.Click
         Try
-            If dcEscl.Current Is Nothing Then Exit Sub
-            dcEscl.RemoveCurrent()
+            grvEscl.NTSDeleteRigaCorrente(dcEscl, True, Nothing)
         Catch ex As Exception
             CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
