@@ -8,27 +8,11 @@ Public Class CruscottiTest
 #Region "Aiuti"
     Private Const MSG_DWE As String = "Funzione disponibile solo con il modulo Data Warehouse Enterprise."
 
-    Private Shared Function Vista(ByVal ctl As Control) As DataGridView
-        Return ctl.Controls.OfType(Of DataGridView)().First()
-    End Function
-
-    ''' <summary>Apri from the toolbar: statistic nStatistica of scenario nScenario in FRMDWOPEN, from history when bStorico.</summary>
-    Private Shared Sub ApriStatistica(ByVal frm As FRMDWQVDA, ByVal nScenario As Integer, ByVal nStatistica As Integer, Optional ByVal bStorico As Boolean = False)
-        Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
-                                             f.cbScenario.SelectedValue = CStr(nScenario)
-                                             f.cbStatistica.SelectedValue = CStr(nStatistica)
-                                             f.ckStorico.Checked = bStorico
-                                             f.cmdOk.PerformClick()
-                                         End Sub)
-        frm.tlbApri.PerformClick()
-    End Sub
-
-    ''' <summary>Tab 4, focus on the first row's cell under the header strColonna, then Impostazione cruscotti; azione gets
+    ''' <summary>Tab 4, focus on the first row's cell of column strColonna, then Impostazione cruscotti; azione gets
     ''' FRMDWCRUS, which is then closed with Esci (and thrown away if it refuses to close).</summary>
     Private Shared Sub ImpostaCruscotti(ByVal frm As FRMDWQVDA, ByVal strColonna As String, ByVal azione As Action(Of FRMDWCRUS))
         frm.tsQvda.SelectedTabPageIndex = 3
-        Dim dgv As DataGridView = Vista(frm.cePivt)
-        dgv.CurrentCell = dgv.Rows(0).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = strColonna).Index)
+        Finestra.FuocoSu(frm, strColonna)
         Finestra.AlDialogo(Of FRMDWCRUS)(Sub(f)
                                              Try
                                                  azione(f)
@@ -43,24 +27,17 @@ Public Class CruscottiTest
         frm.tlbImpostazioneCruscotti.PerformClick()
     End Sub
 
-    ''' <summary>As the user in FRMDWCRUS: puts the value in the cell of column col of row nRiga.</summary>
-    Private Shared Sub Scrivi(ByVal f As FRMDWCRUS, ByVal nRiga As Integer, ByVal col As NTSGridColumn, ByVal oValore As Object)
-        Dim dgv As DataGridView = Vista(f.grCrus)
-        dgv.CurrentCell = dgv.Rows(nRiga).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Tag Is col).Index)
-        f.grvCrus.SetFocusedValue(oValore)
-    End Sub
-
     ''' <summary>Nuovo in FRMDWCRUS, the required columns filled in, then Salva.</summary>
     Private Shared Sub NuovoCruscotto(ByVal f As FRMDWCRUS, ByVal strAlias As String, ByVal dMassimo As Decimal, ByVal strDescr As String,
                                       ByVal strControllo As String, ByVal strLayout As String)
         f.tlbNuovo.PerformClick()
-        Dim n As Integer = Vista(f.grCrus).Rows.Count - 1
-        Scrivi(f, n, f.dd_alias, strAlias)
-        Scrivi(f, n, f.dd_minimo, 0D)
-        Scrivi(f, n, f.dd_massimo, dMassimo)
-        Scrivi(f, n, f.dd_descr, strDescr)
-        Scrivi(f, n, f.dd_control, strControllo)
-        Scrivi(f, n, f.dd_layout, strLayout)
+        Dim n As Integer = Finestra.Vista(f.grCrus).Rows.Count - 1
+        Finestra.Scrivi(f.grCrus, f.grvCrus, n, f.dd_alias, strAlias)
+        Finestra.Scrivi(f.grCrus, f.grvCrus, n, f.dd_minimo, 0D)
+        Finestra.Scrivi(f.grCrus, f.grvCrus, n, f.dd_massimo, dMassimo)
+        Finestra.Scrivi(f.grCrus, f.grvCrus, n, f.dd_descr, strDescr)
+        Finestra.Scrivi(f.grCrus, f.grvCrus, n, f.dd_control, strControllo)
+        Finestra.Scrivi(f.grCrus, f.grvCrus, n, f.dd_layout, strLayout)
         f.tlbSalva.PerformClick()
     End Sub
 
@@ -77,14 +54,14 @@ Public Class CruscottiTest
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
                             ' "Carica dati da storico" in FRMDWOPEN: refused, nothing is opened
-                            ApriStatistica(frm, 9, 1001, True)
+                            Finestra.ApriStatistica(frm, 9, 1001, True)
                             Assert.Equal({MSG_DWE}, Finestra.Messaggi)
                             Assert.False(frm.pnQvda.Visible)
                             Assert.False(frm.oCleQvda.bStoricoCaricato)
 
                             ' tab "6 - Cruscotti": refused, back to the first tab, no gauge (and no font for them)
                             Finestra.Messaggi.Clear()
-                            ApriStatistica(frm, 9, 1001)
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             Assert.True(frm.pnQvda.Visible)
                             frm.tsQvda.SelectedTabPageIndex = 5
                             Assert.Equal({MSG_DWE}, Finestra.Messaggi)
@@ -110,14 +87,13 @@ Public Class CruscottiTest
                                                                    NuovoCruscotto(f, "fatturato", 30000D, "Fatt.", "ceCrusSxUp", "1")
                                                                    NuovoCruscotto(f, "margine", 10000D, "Marg.", "ceCrusDxUp", "3")
                                                                    ' change the first, leave it for the second, delete the second
-                                                                   Scrivi(f, 0, f.dd_massimo, 25000D)
-                                                                   Scrivi(f, 1, f.dd_descr, "Marg.")
+                                                                   Finestra.Scrivi(f.grCrus, f.grvCrus, 0, f.dd_massimo, 25000D)
+                                                                   Finestra.Scrivi(f.grCrus, f.grvCrus, 1, f.dd_descr, "Marg.")
                                                                    f.tlbCancella.PerformClick()
                                                                End Sub)
                             Assert.Equal({"Eliminare la riga corrente?"}, Finestra.Messaggi)
-                            Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f) f.cmdOk.PerformClick())
-                            frm.tlbSalva.PerformClick()
-                            ApriStatistica(frm, 9, 1001)
+                            Finestra.Salva(frm)
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             Assert.Equal({"fatturato|0|25000|Fatt.|ceCrusSxUp|1"}, Cruscotti(frm))
                             Assert.Equal({"Eliminare la riga corrente?"}, Finestra.Messaggi)
                         End Sub)

@@ -4,25 +4,15 @@ Public Class DettaglioTest
 
     ''' <summary>Statistic 1001 on the pivot tab, its zone shown as "code - description".</summary>
     Private Shared Function Pivot1001() As FRMDWQVDA
-        Dim frm As FRMDWQVDA = Finestra.Apri()
-        Aiuti.ApriStatistica(frm, 9, 1001)
-        Aiuti.Imposta(frm.grCliFor, frm.grvCliFor, "cli_desdimd", "Zona", frm.xx_clivalcombo, "E")
+        Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+        Finestra.Imposta(frm.grCliFor, frm.grvCliFor, "cli_desdimd", "Zona", frm.xx_clivalcombo, "E")
         frm.tsQvda.SelectedTabPageIndex = 3
         Return frm
     End Function
 
-    ''' <summary>Focuses the cell of data field strCampo in the pivot row whose row texts start with testi.</summary>
-    Private Shared Function FuocoSu(ByVal frm As FRMDWQVDA, ByVal strCampo As String, ParamArray testi() As String) As DataGridViewCell
-        Dim dgv As DataGridView = Aiuti.Vista(frm.cePivt)
-        Dim riga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) testi.Select(Function(t, i) CStr(r.Cells(i).Value) = t).All(Function(b) b))
-        Dim col As DataGridViewColumn = dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText.EndsWith(strCampo))
-        dgv.CurrentCell = riga.Cells(col.Index)
-        Return dgv.CurrentCell
-    End Function
-
     ''' <summary>As the user: a double click on the focused cell of the pivot.</summary>
     Private Shared Sub DoppioClic(ByVal frm As FRMDWQVDA)
-        Dim dgv As DataGridView = Aiuti.Vista(frm.cePivt)
+        Dim dgv As DataGridView = Finestra.Vista(frm.cePivt)
         GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(dgv, {New DataGridViewCellEventArgs(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex)})
     End Sub
@@ -46,11 +36,11 @@ Public Class DettaglioTest
     Public Sub Job1_IlDoppioClicSuUnaCellaMostraLeRigheCheLaFormano()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
-                            Dim cella As DataGridViewCell = FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")
+                            Dim cella As DataGridViewCell = Finestra.FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")
                             Dim righe As Func(Of DataTable) = AlDettaglio(Nothing)
                             DoppioClic(frm)
-                            Assert.Equal(CInt(Aiuti.Sql("SELECT COUNT(*) FROM dwmovi JOIN anagra ON an_conto = dw_conto JOIN artico ON ar_codart = dw_codart " &
-                                                        "WHERE dw_tipork IN ('A', 'B') AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), righe().Rows.Count)
+                            Assert.Equal(CInt(Finestra.Sql("SELECT COUNT(*) FROM dwmovi JOIN anagra ON an_conto = dw_conto JOIN artico ON ar_codart = dw_codart " &
+                                                           "WHERE dw_tipork IN ('A', 'B') AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), righe().Rows.Count)
                             Assert.Equal(CDec(cella.Value), Somma(righe(), "fatturato"))
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
@@ -60,7 +50,7 @@ Public Class DettaglioTest
     Public Sub Job2_VisualizzaDettagliSullaCellaConIlFuocoESoloNelPivot()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
-                            Dim cella As DataGridViewCell = FuocoSu(frm, "Margine", "1 - Nord", "10 - Minuteria Totale")
+                            Dim cella As DataGridViewCell = Finestra.FuocoSu(frm, "Margine", "1 - Nord", "10 - Minuteria Totale")
                             Dim righe As Func(Of DataTable) = AlDettaglio(Nothing)
                             frm.tlbVisualizzaDettagli.PerformClick()
                             Assert.Equal(CDec(cella.Value), Somma(righe(), "margine"))
@@ -78,11 +68,10 @@ Public Class DettaglioTest
     Public Sub Job3_DocumentiENavigazionePassanoLaChiaveDelDocumentoAlGestionale()
         Finestra.Esegui(Sub()
                             ' statistic 1 (orders, scenario 1) with its month shown by code
-                            Dim frm As FRMDWQVDA = Finestra.Apri()
-                            Aiuti.ApriStatistica(frm, 1, 1)
-                            Aiuti.Imposta(frm.grPer, frm.grvPer, "per_desdimd", "Mese", frm.xx_pervalcombo, "C")
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(1, 1)
+                            Finestra.Imposta(frm.grPer, frm.grvPer, "per_desdimd", "Mese", frm.xx_pervalcombo, "C")
                             frm.tsQvda.SelectedTabPageIndex = 3
-                            FuocoSu(frm, "Valore ordinato", "11010001 - Rossi Mario s.n.c.")
+                            Finestra.FuocoSu(frm, "Valore ordinato", "11010001 - Rossi Mario s.n.c.")
                             Dim strChiave As String = ""
                             Dim righe As Func(Of DataTable) = AlDettaglio(Sub(f)
                                                                               Dim r As DataRow = f.grvDett.NTSGetCurrentDataRow()
@@ -104,8 +93,8 @@ Public Class DettaglioTest
     Public Sub Job4_UnaCellaSenzaRigheDaIlMessaggioEIlDettaglioSiChiude()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
-                            FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")
-                            Aiuti.Sql("DELETE FROM dwmovi")
+                            Finestra.FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")
+                            Finestra.Sql("DELETE FROM dwmovi")
                             ' the dialog may show while it closes itself; still shown at the next look, it did not close
                             Dim bRimasto As Boolean = False
                             Finestra.AlDialogo(Of FRMDWDETT)(Sub(f) Finestra.AlDialogo(Of FRMDWDETT)(Sub(g)
@@ -122,20 +111,20 @@ Public Class DettaglioTest
     Public Sub IlDettaglioDiUnValoreMancanteEDiUnaDescrizioneConCodice()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
-                            QueryTest.RigaSenzaAnagrafiche()
-                            Aiuti.ApriStatistica(frm, 9, 1001)
-                            Aiuti.Imposta(frm.grCliFor, frm.grvCliFor, "cli_desdimd", "Zona", frm.xx_clivalcombo, "F")
-                            Aiuti.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docselez, "S")
-                            Aiuti.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docvalcombo, "F")
+                            Finestra.RigaSenzaAnagrafiche()
+                            Finestra.ApriStatistica(frm, 9, 1001)
+                            Finestra.Imposta(frm.grCliFor, frm.grvCliFor, "cli_desdimd", "Zona", frm.xx_clivalcombo, "F")
+                            Finestra.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docselez, "S")
+                            Finestra.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docvalcombo, "F")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             ' "***" (no zone, no group): the line without customer and article
-                            Dim cella As DataGridViewCell = FuocoSu(frm, "Fatturato", "***", "***", "2024", "Fattura - A")
+                            Dim cella As DataGridViewCell = Finestra.FuocoSu(frm, "Fatturato", "***", "***", "2024", "Fattura - A")
                             Dim righe As Func(Of DataTable) = AlDettaglio(Nothing)
                             DoppioClic(frm)
                             Assert.Equal({"IGNOTO"}, righe().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("articolo"))).ToArray())
                             Assert.Equal(CDec(cella.Value), Somma(righe(), "fatturato"))
                             ' "description - code" of a zone and of a listed value
-                            cella = FuocoSu(frm, "Fatturato", "Sud - 3", "10 - Minuteria", "2024", "Documento di trasporto - B")
+                            cella = Finestra.FuocoSu(frm, "Fatturato", "Sud - 3", "10 - Minuteria", "2024", "Documento di trasporto - B")
                             righe = AlDettaglio(Nothing)
                             DoppioClic(frm)
                             Assert.Equal(CDec(cella.Value), Somma(righe(), "fatturato"))

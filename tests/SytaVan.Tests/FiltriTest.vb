@@ -8,35 +8,17 @@
 Public Class FiltriTest
 
 #Region "Aiuti"
-    ''' <summary>The DataGridView the grid stand-in draws on.</summary>
-    Private Shared Function Vista(ByVal gr As NTSGrid) As DataGridView
-        Return gr.Controls.OfType(Of DataGridView)().First()
-    End Function
-
-    ''' <summary>The values of a field in the rows the grid shows, in order.</summary>
-    Private Shared Function Valori(ByVal gr As NTSGrid, ByVal strCampo As String) As List(Of String)
-        Return Vista(gr).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)(strCampo))).ToList()
-    End Function
-
     ''' <summary>As the user: clicks the cell of column col in the row whose strCampo is strChiave (the grid gets the focus).</summary>
     Private Shared Sub Clicca(ByVal gr As NTSGrid, ByVal strCampo As String, ByVal strChiave As String, ByVal col As NTSGridColumn)
-        Dim dgv As DataGridView = Vista(gr)
-        Dim n As Integer = Valori(gr, strCampo).IndexOf(strChiave)
-        Assert.True(n >= 0, strChiave & " non e' nella griglia")
-        dgv.Focus()
-        dgv.CurrentCell = dgv.Rows(n).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Tag Is col).Index)
+        Finestra.Vista(gr).Focus()
+        Finestra.Fuoco(gr, Finestra.Riga(gr, strCampo, strChiave), col)
         Application.DoEvents()
     End Sub
-
-    ''' <summary>Opens statistic 1001 from the start.</summary>
-    Private Shared Function Apri1001() As FRMDWQVDA
-        Return Finestra.Apri("/param", "APRI;1001")
-    End Function
 
     ''' <summary>Tab 2: the filter rows it shows, as field|NOT|nulls|condition|value 1|value 2|read-only.</summary>
     Private Shared Function Filtri(ByVal frm As FRMDWQVDA) As List(Of String)
         frm.tsQvda.SelectedTabPageIndex = 1
-        Return Vista(frm.grFiltri).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).
+        Return Finestra.Vista(frm.grFiltri).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)).
             Select(Function(r) String.Join("|", {"fi_alias", "fi_not", "fi_null", "fi_tipocond", "fi_val1", "fi_val2", "fi_readonly"}.
                                                 Select(Function(c) CStr(r(c))))).ToList()
     End Function
@@ -45,7 +27,7 @@ Public Class FiltriTest
     Private Shared Function Dati(ByVal frm As FRMDWQVDA, ByVal strColonna As String) As List(Of String)
         frm.tsQvda.SelectedTabPageIndex = 2
         Application.DoEvents()
-        Return Valori(frm.grGriglia, strColonna).Distinct().OrderBy(Function(s) s).ToList()
+        Return Finestra.Valori(frm.grGriglia, strColonna).Distinct().OrderBy(Function(s) s).ToList()
     End Function
 
     ''' <summary>Nuovo filtro on the row strDescr of grid gr of tab 1 (column strCampo); azione fills FRMDWINFI, which is then
@@ -91,7 +73,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub NuovoFiltroSuUnaDimensioneFiltraIDati()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             Assert.Equal(ZONE, Dati(frm, "zona"))
                             NuovoFiltroZona(frm, Sub(f)
                                                      Assert.Equal("Zona", f.edCampo.Text)
@@ -110,7 +92,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub ApriFiltroMostraIValoriESalvaLaModifica()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             Assert.Equal({"2023", "2024"}, Dati(frm, "anno"))
                             frm.tsQvda.SelectedTabPageIndex = 1
                             Clicca(frm.grFiltri, "fi_alias", "Anno", frm.fi_val1)
@@ -135,7 +117,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub FiltroSelezionatoEdEliminaFiltro()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             NuovoFiltroZona(frm, Sub(f) f.edValore1.Text = "1")
                             NuovoFiltro(frm, frm.grPro, frm.pro_desdimd, "pro_desdimd", "Gruppo merceologico", Sub(f) f.edValore1.Text = "10")
                             Assert.Equal({"10 - Minuteria"}, Dati(frm, "gruppo_merc"))
@@ -157,7 +139,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub ValoriModificatiNellaGrigliaDeiFiltri()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             NuovoFiltroZona(frm, Sub(f)
                                                      f.cbTipo.SelectedValue = "T"
                                                      f.edValore1.Text = "1"
@@ -177,7 +159,7 @@ Public Class FiltriTest
                             frm.grvFiltri.SetFocusedValue("2024")
                             Clicca(frm.grFiltri, "fi_alias", "Zona", frm.fi_val1)
                             Assert.Equal({"Anno|N|N| >= |2024||N", "Zona|N|N| Compreso |1|3|N"}, Filtri(frm))
-                            Assert.Equal({"2024", "1 - 3"}, Valori(frm.grFiltri, "xx_valore"))
+                            Assert.Equal({"2024", "1 - 3"}, Finestra.Valori(frm.grFiltri, "xx_valore"))
                             Assert.Equal({"Centro", "Nord", "Sud"}, Dati(frm, "zona"))
                             Assert.Equal({"2024"}, Dati(frm, "anno"))
                             Assert.Empty(Finestra.Messaggi)
@@ -187,7 +169,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub ValoreSceltoDallaTabellaDelloZoom()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             Dim voci As New List(Of String)
                             NuovoFiltroZona(frm, Sub(f)
                                                      AlZoom("2", voci)
@@ -203,7 +185,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub ValoreSceltoDallaListaDellaDimensione()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             ' Classe cliente (94): the list of TABAEXT. Customers of class B are in zones 1 and 4.
                             Dim voci As New List(Of String)
                             NuovoFiltro(frm, frm.grCliFor, frm.cli_desdimd, "cli_desdimd", "Classe cliente",
@@ -225,7 +207,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub ValoriNonValidiRifiutatiDallaFinestraDelFiltro()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             Dim Rifiuta = Sub(f As FRMDWINFI, strValore As String)
                                               f.edValore1.Text = strValore
                                               f.edValore1_Validated(f.edValore1, EventArgs.Empty)
@@ -261,7 +243,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub DateScritteEDateRelative()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             ' A relative date cannot be edited in the grid: refused, nothing stored.
                             NuovoFiltro(frm, frm.grPer, frm.per_desdimd, "per_desdimd", "Data documento",
                                         Sub(f)
@@ -285,7 +267,7 @@ Public Class FiltriTest
     <Fact>
     Public Sub PiuFiltriSulloStessoCampoValgonoInsieme()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             NuovoFiltro(frm, frm.grPer, frm.per_desdimd, "per_desdimd", "Anno",
                                         Sub(f)
                                             f.cbTipo.SelectedValue = "D"

@@ -109,12 +109,7 @@ Public Class GraficoTest
                             frm.tlbTorta.PerformClick()
                             frm.tlbDisattivaTotaliGeneraliGr.PerformClick()
                             ' another statistic: the buttons start again from bars and grand totals off, and so does the chart
-                            Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
-                                                                 f.cbScenario.SelectedValue = "9"
-                                                                 f.cbStatistica.SelectedValue = "1001"
-                                                                 f.cmdOk.PerformClick()
-                                                             End Sub)
-                            frm.tlbApri.PerformClick()
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 3
                             frm.tsQvda.SelectedTabPageIndex = 6
                             Assert.True(frm.tlbBarre.Down)
@@ -143,9 +138,7 @@ Public Class GraficoTest
                             Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             ' the statistic's filter Anno >= 2023 becomes Anno >= 2030: no document
                             frm.tsQvda.SelectedTabPageIndex = 1
-                            Dim dgv As DataGridView = frm.grFiltri.Controls.OfType(Of DataGridView)().First()
-                            dgv.CurrentCell = dgv.Rows(0).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Tag Is frm.fi_val1).Index)
-                            frm.grvFiltri.SetFocusedValue("2030")
+                            Finestra.Scrivi(frm.grFiltri, frm.grvFiltri, 0, frm.fi_val1, "2030")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             frm.tsQvda.SelectedTabPageIndex = 6
                             Assert.EndsWith("#ERRORE IN CONFIGURAZIONE#", frm.lbChar.Text)
@@ -157,17 +150,7 @@ Public Class GraficoTest
     Public Sub LaColonnaCalcolataHaLaSuaSerie()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
-                            frm.tsQvda.SelectedTabPageIndex = 4
-                            Finestra.AlDialogo(Of FRMDWCALC)(Sub(f)
-                                                                 f.edAlias.Text = "perc_margine"
-                                                                 f.cbPerc.SelectedValue = "S"
-                                                                 f.cbAlias1.SelectedIndex = f.cbAlias1.Items.IndexOf("margine")
-                                                                 f.cbTipo.SelectedValue = "/"
-                                                                 f.cbAlias2.SelectedIndex = f.cbAlias2.Items.IndexOf("fatturato")
-                                                                 f.cmdOk.PerformClick()
-                                                                 If f.Visible Then f.cmdAnnulla.PerformClick()
-                                                             End Sub)
-                            frm.tlbNuovaCol.PerformClick()
+                            Finestra.NuovaColonna(frm, "perc_margine", "margine", "/", "fatturato", "S")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             frm.tsQvda.SelectedTabPageIndex = 6
                             Assert.Equal({"Fatturato", "Margine", "perc_margine"}, Serie(frm.ceChar).Select(Function(s) s.Item1))

@@ -12,17 +12,6 @@ Public Class OutputTest
 #Region "Aiuti"
     Private Const STATISTICA As String = "Fatturato per zona e gruppo"
 
-    Private Shared Function Apri1001() As FRMDWQVDA
-        Dim frm As FRMDWQVDA = Finestra.Apri()
-        Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
-                                             f.cbScenario.SelectedValue = "9"
-                                             f.cbStatistica.SelectedValue = "1001"
-                                             f.cmdOk.PerformClick()
-                                         End Sub)
-        frm.tlbApri.PerformClick()
-        Return frm
-    End Function
-
     Private Shared Function Cartella() As String
         Dim strDir As String = Path.Combine(CLE__MENU.SettingsDir(), "output-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strDir)
@@ -30,7 +19,7 @@ Public Class OutputTest
     End Function
 
     ''' <summary>Answers the next save dialog with strFile, as the user typing the name and pressing Save.</summary>
-    Private Shared Sub Salva(ByVal strFile As String)
+    Private Shared Sub SalvaCome(ByVal strFile As String)
         Dim t As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.GetType().Name = "DialogForm")
@@ -52,20 +41,9 @@ Public Class OutputTest
         Return l
     End Function
 
-    ''' <summary>The cells a DataGridView shows: the header texts, then the formatted cells of each row.</summary>
-    Private Shared Function Schermo(ByVal ctl As Control) As List(Of String())
-        Dim dgv As DataGridView = ctl.Controls.OfType(Of DataGridView).First()
-        Dim righe As New List(Of String()) From {dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText).ToArray()}
-        For Each r As DataGridViewRow In dgv.Rows
-            righe.Add(r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(If(c.FormattedValue, ""))).ToArray())
-        Next
-        Return righe
-    End Function
-
     ''' <summary>The numbers a DataGridView shows, row by row, as text.</summary>
     Private Shared Function Numeri(ByVal ctl As Control) As List(Of String)
-        Dim dgv As DataGridView = ctl.Controls.OfType(Of DataGridView).First()
-        Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).
+        Return Finestra.Vista(ctl).Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).
             Where(Function(c) TypeOf c.Value Is Decimal OrElse TypeOf c.Value Is Integer).Select(Function(c) CDec(c.Value).ToString("0.##")))).ToList()
     End Function
 
@@ -107,27 +85,15 @@ Public Class OutputTest
         Return strMsg.Split("|"c)(1)
     End Function
 
-    Private Shared Function Sql(ByVal strSQL As String) As List(Of String)
-        Dim righe As New List(Of String)
-        Using cn As New Npgsql.NpgsqlConnection(New CLE__APP().Db.Connessione)
-            cn.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(strSQL, cn), rd As Npgsql.NpgsqlDataReader = cmd.ExecuteReader()
-                While rd.Read()
-                    righe.Add(String.Join("|", Enumerable.Range(0, rd.FieldCount).Select(Function(i) CStr(rd(i)).Trim)))
-                End While
-            End Using
-        End Using
-        Return righe
-    End Function
 #End Region
 
     <Fact>
     Public Sub Job1_StampaDiGrigliaPivotEGraficoConIntestazioni()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
                             frm.tlbStampaVideo.PerformClick()
-                            Dim griglia As List(Of String()) = Schermo(frm.grGriglia)
+                            Dim griglia As List(Of String()) = Finestra.Celle(frm.grGriglia)
                             Dim testi As List(Of String) = TestiPdf(FileStampa())
                             Assert.True(griglia.Count > 2)
                             Assert.All(griglia.SelectMany(Function(r) r).Where(Function(s) s <> ""), Sub(s) Assert.Contains(s, testi))
@@ -148,7 +114,7 @@ Public Class OutputTest
                             Assert.Contains("Statistica: " & STATISTICA, testi)
                             Assert.Contains("Pagina: 1 di 1", testi)
                             Assert.Contains(testi, Function(s) s.StartsWith("Azienda: dwqvda") AndAlso s.Contains(" - Utente: "))
-                            Assert.All(Schermo(frm.cePivt).Skip(1).SelectMany(Function(r) r).Where(Function(s) s <> ""), Sub(s) Assert.Contains(s, testi))
+                            Assert.All(Finestra.Celle(frm.cePivt).Skip(1).SelectMany(Function(r) r).Where(Function(s) s <> ""), Sub(s) Assert.Contains(s, testi))
                             Assert.Contains("Statistica: " & STATISTICA, grafico)
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
@@ -157,26 +123,26 @@ Public Class OutputTest
     <Fact>
     Public Sub Job2_IFileEsportatiHannoIValoriDelloSchermo()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             Dim strDir As String = Cartella()
                             frm.tsQvda.SelectedTabPageIndex = 2
-                            Salva(Path.Combine(strDir, "griglia"))
+                            SalvaCome(Path.Combine(strDir, "griglia"))
                             frm.tlbStampaExcel.PerformClick()
                             Assert.Equal(Numeri(frm.grGriglia), NumeriExcel(Path.Combine(strDir, "griglia.xls")))
-                            Salva(Path.Combine(strDir, "griglia.rtf"))
+                            SalvaCome(Path.Combine(strDir, "griglia.rtf"))
                             frm.tlbStampaWord.PerformClick()
                             Dim rtf As String = File.ReadAllText(Path.Combine(strDir, "griglia.rtf"))
                             Assert.StartsWith("{\rtf1", rtf)
-                            Assert.All(Schermo(frm.grGriglia).Skip(1).SelectMany(Function(r) r), Sub(s) Assert.Contains(s & "\cell", rtf))
+                            Assert.All(Finestra.Celle(frm.grGriglia).Skip(1).SelectMany(Function(r) r), Sub(s) Assert.Contains(s & "\cell", rtf))
 
                             frm.tsQvda.SelectedTabPageIndex = 3
-                            Dim pivot As List(Of String()) = Schermo(frm.cePivt)
+                            Dim pivot As List(Of String()) = Finestra.Celle(frm.cePivt)
                             Dim valoriPivot As List(Of String) = Numeri(frm.cePivt)
                             For Each voce As KeyValuePair(Of NTSBarMenuItem, String) In {
                                     New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaExcel, "p.xls"), New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaExcel2007, "p.xlsx"),
                                     New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaPdf, "p.pdf"), New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaHtml, "p.html"),
                                     New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaText, "p.txt"), New KeyValuePair(Of NTSBarMenuItem, String)(frm.tlbEsportaRtf, "p.rtf")}
-                                Salva(Path.Combine(strDir, voce.Value))
+                                SalvaCome(Path.Combine(strDir, voce.Value))
                                 voce.Key.PerformClick()
                             Next
                             Assert.Equal(valoriPivot, NumeriExcel(Path.Combine(strDir, "p.xls")))
@@ -198,7 +164,7 @@ Public Class OutputTest
                             Next
 
                             frm.tsQvda.SelectedTabPageIndex = 6
-                            Salva(Path.Combine(strDir, "grafico"))
+                            SalvaCome(Path.Combine(strDir, "grafico"))
                             frm.tlbEsportaPdf.PerformClick()
                             Dim nFigure As Integer
                             TestiPdf(Path.Combine(strDir, "grafico.pdf"), nFigure)
@@ -210,30 +176,30 @@ Public Class OutputTest
     <Fact>
     Public Sub Job3_ListaSelezionataScriveICodiciDelRisultato()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             ' The code proposed (0) and one beyond 9999 are refused, nothing written.
                             frm.tlbEsportaListsel.PerformClick()
                             Finestra.RisposteTesto.Enqueue("10000")
                             frm.tlbEsportaListsar.PerformClick()
                             Assert.Equal(2, Finestra.Messaggi.Where(Function(m) m = "In codice lista deve essere compreso tra 1 e 9999. Operazione annullata").Count)
-                            Assert.Empty(Sql("SELECT * FROM tablsel"))
+                            Assert.Empty(Finestra.Leggi("SELECT * FROM tablsel"))
                             ' Without a result there are no codes; the grid tab runs the statistic.
                             Finestra.RisposteTesto.Enqueue("7")
                             frm.tlbEsportaListsar.PerformClick()
                             Assert.Contains("Nessun dato estratto: eseguire prima la statistica.", Finestra.Messaggi)
                             frm.tsQvda.SelectedTabPageIndex = 2
                             ' An existing list of the same code is replaced.
-                            Sql("INSERT INTO tablsel VALUES ('PROVA', 'A', 7, 'vecchia'); INSERT INTO listsar VALUES ('PROVA', 7, 'VECCHIO')")
+                            Finestra.Sql("INSERT INTO tablsel VALUES ('PROVA', 'A', 7, 'vecchia'); INSERT INTO listsar VALUES ('PROVA', 7, 'VECCHIO')")
                             Finestra.RisposteTesto.Enqueue("7")
                             Finestra.RisposteTesto.Enqueue("7")
                             frm.tlbEsportaListsar.PerformClick()
                             frm.tlbEsportaListsel.PerformClick()
                             Assert.Equal(2, Finestra.Messaggi.Where(Function(m) m = "Lista generata correttamente").Count)
-                            Assert.Equal({"PROVA|A|7|" & STATISTICA, "PROVA|C|7|" & STATISTICA}, Sql("SELECT * FROM tablsel ORDER BY tb_tipolsel"))
-                            Assert.Equal(Sql("SELECT DISTINCT dw_codart FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 AND dw_codart <> '' ORDER BY 1"),
-                                         Sql("SELECT la_codart FROM listsar WHERE la_codlsel = 7 ORDER BY 1"))
-                            Assert.Equal(Sql("SELECT DISTINCT dw_conto FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 ORDER BY 1"),
-                                         Sql("SELECT ls_conto FROM listsel WHERE ls_codlsel = 7 ORDER BY 1"))
+                            Assert.Equal({"PROVA|A|7|" & STATISTICA, "PROVA|C|7|" & STATISTICA}, Finestra.Leggi("SELECT * FROM tablsel ORDER BY tb_tipolsel"))
+                            Assert.Equal(Finestra.Leggi("SELECT DISTINCT dw_codart FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 AND dw_codart <> '' ORDER BY 1"),
+                                         Finestra.Leggi("SELECT la_codart FROM listsar WHERE la_codlsel = 7 ORDER BY 1"))
+                            Assert.Equal(Finestra.Leggi("SELECT DISTINCT dw_conto FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023 ORDER BY 1"),
+                                         Finestra.Leggi("SELECT ls_conto FROM listsel WHERE ls_codlsel = 7 ORDER BY 1"))
                         End Sub)
     End Sub
 
@@ -241,7 +207,7 @@ Public Class OutputTest
     Public Sub Job4_SchedulaEPartenzaSchedulataScrivonoIlPdfEChiudono()
         Finestra.Esegui(Sub()
                             Dim strDir As String = Cartella()
-                            Dim frm As FRMDWQVDA = Apri1001()
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             Dim strBub As String = Path.Combine(frm.oApp.AscDir, "BNDWQVDA.BUB")
                             File.Delete(strBub)
                             ' The pivot (Yes), to a folder that does not exist: refused.
@@ -271,7 +237,7 @@ Public Class OutputTest
                             frm.Close()
                             frm = Finestra.Apri("/param", "APRI;1001;fatturato")
                             Assert.False(frm.Visible)
-                            Assert.Equal(CDec(Sql("SELECT SUM(dw_valore) FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023")(0)),
+                            Assert.Equal(CDec(Finestra.Sql("SELECT SUM(dw_valore) FROM dwmovi WHERE codditt = 'PROVA' AND dw_tipork IN ('A', 'B') AND dw_anno >= 2023")),
                                          CDec(frm.oCallParams.strPar1))
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)

@@ -2,39 +2,11 @@
 ''' Statistic 1001 of the seed: facts fatturato and margine, dimensions zona, gruppo_merc and anno.</summary>
 Public Class PivotTest
 
-    ''' <summary>Opens the window on statistic 1001 through Apri and its dialog.</summary>
-    Private Shared Function Apri1001() As FRMDWQVDA
-        Dim frm As FRMDWQVDA = Finestra.Apri()
-        Riapri(frm)
+    ''' <summary>Statistic 1001 opened from the toolbar, on the pivot tab.</summary>
+    Private Shared Function Pivot1001() As FRMDWQVDA
+        Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+        frm.tsQvda.SelectedTabPageIndex = 3
         Return frm
-    End Function
-
-    Private Shared Sub Riapri(ByVal frm As FRMDWQVDA)
-        Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
-                                             f.cbScenario.SelectedValue = "9"
-                                             f.cbStatistica.SelectedValue = "1001"
-                                             f.cmdOk.PerformClick()
-                                         End Sub)
-        frm.tlbApri.PerformClick()
-    End Sub
-
-    ''' <summary>The pivot as shown: the header texts, then the texts of each row.</summary>
-    Private Shared Function Celle(ByVal frm As FRMDWQVDA) As List(Of String())
-        Dim dgv As DataGridView = frm.cePivt.Controls.OfType(Of DataGridView).First
-        Dim righe As New List(Of String()) From {dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText).ToArray}
-        For Each r As DataGridViewRow In dgv.Rows
-            righe.Add(r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(If(c.FormattedValue, ""))).ToArray)
-        Next
-        Return righe
-    End Function
-
-    Private Shared Function Sql(ByVal strSQL As String) As Decimal
-        Using cn As New Npgsql.NpgsqlConnection(New CLE__APP().Db.Connessione)
-            cn.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(strSQL, cn)
-                Return CDec(cmd.ExecuteScalar())
-            End Using
-        End Using
     End Function
 
     ''' <summary>The area (CLE__XXPIVT.AreaCampo) of pivot field strCampo, -1 when the pivot has none.</summary>
@@ -57,32 +29,12 @@ Public Class PivotTest
     End Function
 
     Private Shared Function Fatturato(ByVal strWhere As String) As Decimal
-        Return Sql("SELECT SUM(dw_valore) FROM dwmovi WHERE dw_tipork IN ('A', 'B')" & strWhere)
+        Return CDec(Finestra.Sql("SELECT SUM(dw_valore) FROM dwmovi WHERE dw_tipork IN ('A', 'B')" & strWhere))
     End Function
-
-    ''' <summary>Nuova colonna (tab 5) with FRMDWCALC filled by riempi and confirmed.</summary>
-    Private Shared Sub NuovaColonna(ByVal frm As FRMDWQVDA, ByVal riempi As Action(Of FRMDWCALC))
-        frm.tsQvda.SelectedTabPageIndex = 4
-        Finestra.AlDialogo(Of FRMDWCALC)(Sub(f)
-                                             riempi(f)
-                                             f.cmdOk.PerformClick()
-                                             If f.Visible Then f.cmdAnnulla.PerformClick()
-                                         End Sub)
-        frm.tlbNuovaCol.PerformClick()
-    End Sub
-
-    ''' <summary>Operands chosen by alias: campo 1, operator, campo 2, kind of calculation.</summary>
-    Private Shared Sub Operandi(ByVal f As FRMDWCALC, ByVal strAlias As String, ByVal strCampo1 As String, ByVal strOp As String, ByVal strCampo2 As String, ByVal strPerc As String)
-        f.edAlias.Text = strAlias
-        f.cbPerc.SelectedValue = strPerc
-        f.cbAlias1.SelectedIndex = f.cbAlias1.Items.IndexOf(strCampo1)
-        f.cbTipo.SelectedValue = strOp
-        If strCampo2 <> "" Then f.cbAlias2.SelectedIndex = f.cbAlias2.Items.IndexOf(strCampo2)
-    End Sub
 
     ''' <summary>The values of the pivot's grid by column header (Nothing for an empty cell), row by row.</summary>
     Private Shared Function Valori(ByVal frm As FRMDWQVDA) As List(Of Dictionary(Of String, Object))
-        Dim dgv As DataGridView = frm.cePivt.Controls.OfType(Of DataGridView).First
+        Dim dgv As DataGridView = Finestra.Vista(frm.cePivt)
         Dim righe As New List(Of Dictionary(Of String, Object))
         For Each r As DataGridViewRow In dgv.Rows
             Dim d As New Dictionary(Of String, Object)
@@ -103,11 +55,10 @@ Public Class PivotTest
     <Fact>
     Public Sub Job1_IlPivotMostraLeDimensioniInRigaEIFactSommatiConITotali()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            frm.tsQvda.SelectedTabPageIndex = 3
+                            Dim frm As FRMDWQVDA = Pivot1001()
                             Assert.Equal(New Integer() {0, 0, 0, 1, 1}, {Area(frm, "zona"), Area(frm, "gruppo_merc"), Area(frm, "anno"), Area(frm, "fatturato"), Area(frm, "margine")})
                             Assert.Equal(Fatturato(""), Totale(frm, "fatturato"))
-                            Dim righe As List(Of String()) = Celle(frm)
+                            Dim righe As List(Of String()) = Finestra.Celle(frm.cePivt)
                             Assert.Contains(righe, Function(r) r.Contains("Nord Totale"))
                             Assert.Equal(NTSXXPIVT.TOTALE_GENERALE, righe.Last()(0))
                             Assert.Empty(Finestra.Messaggi)
@@ -117,31 +68,32 @@ Public Class PivotTest
     <Fact>
     Public Sub Job2_LeVociOrdinaTotaliColoriCambianoIlPivot()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            frm.tsQvda.SelectedTabPageIndex = 3
-                            Dim nRighe As Integer = Celle(frm).Count
+                            Dim frm As FRMDWQVDA = Pivot1001()
+                            Dim nRighe As Integer = Finestra.Celle(frm.cePivt).Count
                             frm.tlbDisattivaTotali.PerformClick()
-                            Assert.DoesNotContain(Celle(frm), Function(r) r.Contains("Nord Totale"))
+                            Assert.DoesNotContain(Finestra.Celle(frm.cePivt), Function(r) r.Contains("Nord Totale"))
                             frm.tlbDisattivaTotaliRiga.PerformClick()
                             Assert.Equal("Per utilizzare la funzione Disattiva Totali Riga despuntare la scelta di Disattiva Totali", Finestra.Messaggi.Single())
                             Assert.False(frm.tlbDisattivaTotaliRiga.Down)
                             frm.tlbDisattivaTotali.PerformClick()
                             frm.tlbDisattivaTotaliRiga.PerformClick()
-                            Assert.DoesNotContain(Celle(frm), Function(r) r.Contains("Nord Totale"))
+                            Assert.DoesNotContain(Finestra.Celle(frm.cePivt), Function(r) r.Contains("Nord Totale"))
                             frm.tlbDisattivaTotali.PerformClick()
                             Assert.Contains("Per utilizzare la funzione Disattiva Totali despuntare la scelta Disattiva Totali Riga", Finestra.Messaggi)
                             frm.tlbDisattivaTotaliRiga.PerformClick()
-                            Assert.Equal(nRighe, Celle(frm).Count)
+                            Assert.Equal(nRighe, Finestra.Celle(frm.cePivt).Count)
                             frm.tlbDisTotGen.PerformClick()
-                            Assert.NotEqual(NTSXXPIVT.TOTALE_GENERALE, Celle(frm).Last()(0))
+                            Assert.NotEqual(NTSXXPIVT.TOTALE_GENERALE, Finestra.Celle(frm.cePivt).Last()(0))
+                            Dim nEspanse As Integer = Finestra.Celle(frm.cePivt).Count
                             frm.tlbComprimi.PerformClick()
                             Dim strPrimo As String = PrimaRiga(frm)
-                            Assert.Equal(1 + frm.oCleQvda.dsDwarehe.Tables("DWAREHE").DefaultView.ToTable(True, strPrimo).Rows.Count, Celle(frm).Count)
+                            Assert.Equal(1 + frm.oCleQvda.dsDwarehe.Tables("DWAREHE").DefaultView.ToTable(True, strPrimo).Rows.Count, Finestra.Celle(frm.cePivt).Count)
                             frm.tlbEspandi.PerformClick()
+                            Assert.Equal(nEspanse, Finestra.Celle(frm.cePivt).Count)
                             frm.tlbInvertiRigCol.PerformClick()
                             Assert.Equal(2, Area(frm, "zona"))
                             frm.tlbFissaDimensioniRighePivot.PerformClick()
-                            Assert.True(frm.cePivt.Controls.OfType(Of DataGridView).First.Columns(0).Frozen)
+                            Assert.True(Finestra.Vista(frm.cePivt).Columns(0).Frozen)
                             frm.tlbOpzioniColori.PerformClick()
                             Assert.Equal(Drawing.Color.White, frm.cePivt.BackColor)
                         End Sub)
@@ -150,32 +102,27 @@ Public Class PivotTest
     <Fact>
     Public Sub Job3_IlLayoutSalvatoTornaAllaRiapertura()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            frm.tsQvda.SelectedTabPageIndex = 3
+                            Dim frm As FRMDWQVDA = Pivot1001()
                             frm.cePivt.NTSSetAreaPosition("anno", "2", 0)
                             frm.cePivt.NTSSetAreaPosition("gruppo_merc", "0", 0)
                             frm.cePivt.NTSSetFilterValuesValues("zona", "Estero", "String")
                             frm.tlbAdattaLarghezza.PerformClick()
-                            Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f)
-                                                                 f.opStatistica0.Checked = True
-                                                                 f.cmdOk.PerformClick()
-                                                             End Sub)
-                            frm.tlbSalva.PerformClick()
-                            Riapri(frm)
+                            Finestra.Salva(frm, Sub(f) f.opStatistica0.Checked = True)
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 3
                             Assert.Equal(2, Area(frm, "anno"))
                             Assert.Equal("gruppo_merc", PrimaRiga(frm), True)
                             Assert.Equal(Fatturato(" AND dw_conto IN (SELECT an_conto FROM anagra WHERE an_zona <> 4)"), Totale(frm, "fatturato"))
                             Assert.True(frm.tlbAdattaLarghezza.Checked)
-                            Assert.Contains(Celle(frm)(0), Function(h) h.StartsWith("2024"))
+                            Assert.Contains(Finestra.Celle(frm.cePivt)(0), Function(h) h.StartsWith("2024"))
                         End Sub)
     End Sub
 
     <Fact>
     Public Sub Job4_UnaNuovaColonnaCalcolataCompareNelPivot()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            NuovaColonna(frm, Sub(f) Operandi(f, "perc_margine", "margine", "/", "fatturato", "S"))
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                            Finestra.NuovaColonna(frm, "perc_margine", "margine", "/", "fatturato", "S")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             Assert.Equal(1, Area(frm, "perc_margine"))
                             Assert.Equal(Math.Round(Totale(frm, "margine") / Totale(frm, "fatturato") * 100, 6), Math.Round(Totale(frm, "perc_margine"), 6))
@@ -186,12 +133,10 @@ Public Class PivotTest
     <Fact>
     Public Sub IlPivotSommaSubtotaliTotaliDiColonnaETotaleGenerale()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            frm.tsQvda.SelectedTabPageIndex = 3
+                            Dim frm As FRMDWQVDA = Pivot1001()
                             frm.cePivt.NTSSetAreaPosition("anno", "2", 0)
                             frm.cePivt.NTSSetAreaPosition("zona", "0", 0)
                             Dim righe As List(Of Dictionary(Of String, Object)) = Valori(frm)
-                            Dim strTitoloZona As String = righe(0).Keys(0).Split("#"c)(0)
                             For Each r As Dictionary(Of String, Object) In righe
                                 Assert.Equal(Valore(r, "2023" & vbLf & "Fatturato") + Valore(r, "2024" & vbLf & "Fatturato"), Valore(r, NTSXXPIVT.TOTALE_GENERALE & vbLf & "Fatturato"))
                             Next
@@ -207,11 +152,11 @@ Public Class PivotTest
     <Fact>
     Public Sub IlNomeDellaColonnaCalcolataDeveEssereNuovoEFattoDiLettere()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            NuovaColonna(frm, Sub(f) Operandi(f, "perc-margine", "margine", "/", "fatturato", "S"))
-                            NuovaColonna(frm, Sub(f) Operandi(f, "Fatturato", "margine", "/", "fatturato", "S"))
-                            NuovaColonna(frm, Sub(f) Operandi(f, "perc_margine", "margine", "/", "fatturato", "S"))
-                            NuovaColonna(frm, Sub(f) Operandi(f, "PERC_MARGINE", "margine", "+", "fatturato", "N"))
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                            Finestra.NuovaColonna(frm, "perc-margine", "margine", "/", "fatturato", "S")
+                            Finestra.NuovaColonna(frm, "Fatturato", "margine", "/", "fatturato", "S")
+                            Finestra.NuovaColonna(frm, "perc_margine", "margine", "/", "fatturato", "S")
+                            Finestra.NuovaColonna(frm, "PERC_MARGINE", "margine", "+", "fatturato", "N")
                             Assert.Contains("Nome campo risultato non e' valido. Inserire solo lettere maiuscole o minuscole.", Finestra.Messaggi)
                             Assert.Contains("Il nome campo risultato |Fatturato| e' gia' utilizzato.", Finestra.Messaggi)
                             Assert.Contains("Il nome campo risultato |PERC_MARGINE| e' gia' utilizzato.", Finestra.Messaggi)
@@ -233,9 +178,9 @@ Public Class PivotTest
     <Fact>
     Public Sub LeColonneInPercentualeDiColonnaEInTrendSiCalcolanoSulPivot()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            NuovaColonna(frm, Sub(f) Operandi(f, "quota", "fatturato", "+", "", "C"))
-                            NuovaColonna(frm, Sub(f) Operandi(f, "trend", "fatturato", "+", "", "T"))
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                            Finestra.NuovaColonna(frm, "quota", "fatturato", "+", "", "C")
+                            Finestra.NuovaColonna(frm, "trend", "fatturato", "+", "", "T")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             frm.cePivt.NTSSetAreaPosition("anno", "0", 99)
                             Dim ds As DataSet = Nothing
@@ -261,27 +206,25 @@ Public Class PivotTest
     <Fact>
     Public Sub LaColonnaCalcolataSiSalvaConLaStatisticaESiElimina()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Apri1001()
-                            NuovaColonna(frm, Sub(f) Operandi(f, "perc_margine", "margine", "/", "fatturato", "S"))
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                            Finestra.NuovaColonna(frm, "perc_margine", "margine", "/", "fatturato", "S")
                             frm.tsQvda.SelectedTabPageIndex = 3
                             Dim dSomma As Decimal = Totale(frm, "perc_margine")
                             frm.tlbEseguiSommaTotaliColonneCalcolate.PerformClick()
                             Assert.NotEqual(dSomma, Totale(frm, "perc_margine"))
                             frm.tlbEseguiSommaTotaliColonneCalcolate.PerformClick()
-                            Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f) f.cmdOk.PerformClick())
-                            frm.tlbSalva.PerformClick()
-                            Riapri(frm)
+                            Finestra.Salva(frm)
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 3
                             Assert.Equal(dSomma, Totale(frm, "perc_margine"))
                             frm.tsQvda.SelectedTabPageIndex = 4
                             frm.tlbEliminaCol.PerformClick()
                             frm.tsQvda.SelectedTabPageIndex = 3
                             Assert.Equal(-1, Area(frm, "perc_margine"))
-                            Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f) f.cmdOk.PerformClick())
-                            frm.tlbSalva.PerformClick()
-                            Assert.Equal(0D, Sql("SELECT COUNT(*) FROM dwcamcal WHERE cc_coddwim = 1001"))
-                            Assert.Equal(0D, Sql("SELECT COUNT(*) FROM dwlayoute WHERE dl_coddwim = 1001 AND dl_nomeogg = 'perc_margine'"))
-                            Assert.NotEqual(0D, Sql("SELECT COUNT(*) FROM dwlayoute WHERE dl_coddwim = 1001 AND dl_nomeogg = 'margine'"))
+                            Finestra.Salva(frm)
+                            Assert.Equal(0D, CDec(Finestra.Sql("SELECT COUNT(*) FROM dwcamcal WHERE cc_coddwim = 1001")))
+                            Assert.Equal(0D, CDec(Finestra.Sql("SELECT COUNT(*) FROM dwlayoute WHERE dl_coddwim = 1001 AND dl_nomeogg = 'perc_margine'")))
+                            Assert.NotEqual(0D, CDec(Finestra.Sql("SELECT COUNT(*) FROM dwlayoute WHERE dl_coddwim = 1001 AND dl_nomeogg = 'margine'")))
                         End Sub)
     End Sub
 

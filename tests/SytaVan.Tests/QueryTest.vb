@@ -7,7 +7,7 @@ Public Class QueryTest
 
     ''' <summary>The rows tab 3 shows: for each, the values of the grid's visible columns by field name.</summary>
     Private Shared Function Righe(ByVal frm As FRMDWQVDA) As List(Of Dictionary(Of String, Object))
-        Dim dgv As DataGridView = Aiuti.Vista(frm.grGriglia)
+        Dim dgv As DataGridView = Finestra.Vista(frm.grGriglia)
         Dim campi As List(Of String) = dgv.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.DataPropertyName).ToList()
         Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) campi.ToDictionary(Function(c) c, Function(c) CType(r.DataBoundItem, DataRowView)(c))).ToList()
     End Function
@@ -21,20 +21,19 @@ Public Class QueryTest
     <Fact>
     Public Sub Job1_LaGrigliaHaUnaRigaPerGruppoConLeSommeERifaLaQueryDopoIlTab1()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Finestra.Apri()
-                            Aiuti.ApriStatistica(frm, 9, 1001)
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
-                            Assert.Equal(CInt(Aiuti.Sql("SELECT COUNT(*) FROM (SELECT DISTINCT an_zona, ar_gruppo, dw_anno " & VENDITE & ") q")), Righe(frm).Count)
+                            Assert.Equal(CInt(Finestra.Sql("SELECT COUNT(*) FROM (SELECT DISTINCT an_zona, ar_gruppo, dw_anno " & VENDITE & ") q")), Righe(frm).Count)
                             Assert.Equal({"zona", "gruppo_merc", "anno", "fatturato", "margine"}, Righe(frm)(0).Keys.ToArray())
                             Dim r As Dictionary(Of String, Object) = Riga(frm, "Nord", "10 - Minuteria", 2023)
-                            Assert.Equal(CDec(Aiuti.Sql("SELECT SUM(dw_valore) " & VENDITE & "AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), CDec(r("fatturato")))
-                            Assert.Equal(CDec(Aiuti.Sql("SELECT SUM(dw_valore - dw_costo) " & VENDITE & "AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), CDec(r("margine")))
+                            Assert.Equal(CDec(Finestra.Sql("SELECT SUM(dw_valore) " & VENDITE & "AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), CDec(r("fatturato")))
+                            Assert.Equal(CDec(Finestra.Sql("SELECT SUM(dw_valore - dw_costo) " & VENDITE & "AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), CDec(r("margine")))
 
                             frm.tsQvda.SelectedTabPageIndex = 0
-                            Aiuti.Imposta(frm.grPer, frm.grvPer, "per_desdimd", "Anno", frm.xx_perselez, "N")
+                            Finestra.Imposta(frm.grPer, frm.grvPer, "per_desdimd", "Anno", frm.xx_perselez, "N")
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Assert.Equal({"zona", "gruppo_merc", "fatturato", "margine"}, Righe(frm)(0).Keys.ToArray())
-                            Assert.Equal(CDec(Aiuti.Sql("SELECT SUM(dw_valore) " & VENDITE & "AND an_zona = 1 AND ar_gruppo = 10")),
+                            Assert.Equal(CDec(Finestra.Sql("SELECT SUM(dw_valore) " & VENDITE & "AND an_zona = 1 AND ar_gruppo = 10")),
                                          CDec(Righe(frm).Single(Function(x) CStr(x("zona")) = "Nord" AndAlso CStr(x("gruppo_merc")) = "10 - Minuteria")("fatturato")))
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
@@ -43,22 +42,17 @@ Public Class QueryTest
     <Fact>
     Public Sub Job2_NessunDatoEStatisticaSenzaFact()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Finestra.Apri()
-                            Aiuti.ApriStatistica(frm, 9, 1001)
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             ' the extra condition of "Altre impostazioni" goes in the WHERE
-                            Finestra.AlDialogo(Of FRMDWALIM)(Sub(f)
-                                                                 f.edSelwherem.Text = "dwmovi.dw_anno > 2030"
-                                                                 f.cmdOk.PerformClick()
-                                                             End Sub)
-                            frm.cmdDatiTestata.PerformClick()
+                            Finestra.AltreImpostazioni(frm, Sub(f) f.edSelwherem.Text = "dwmovi.dw_anno > 2030")
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Assert.Equal({NESSUN_DATO}, Finestra.Messaggi)
                             Assert.Equal(0, frm.oCleQvda.dsDwarehe.Tables("DWAREHE").Rows.Count)
 
                             Finestra.Messaggi.Clear()
                             frm.tsQvda.SelectedTabPageIndex = 0
-                            Aiuti.Imposta(frm.grDati, frm.grvDati, "dat_desdimd", "Fatturato", frm.xx_datselez, "N")
-                            Aiuti.Imposta(frm.grDati, frm.grvDati, "dat_desdimd", "Margine", frm.xx_datselez, "N")
+                            Finestra.Imposta(frm.grDati, frm.grvDati, "dat_desdimd", "Fatturato", frm.xx_datselez, "N")
+                            Finestra.Imposta(frm.grDati, frm.grvDati, "dat_desdimd", "Margine", frm.xx_datselez, "N")
                             frm.oCleQvda.strSQLH = ""
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Assert.Equal({"Selezionare almeno un Facts."}, Finestra.Messaggi)
@@ -70,8 +64,7 @@ Public Class QueryTest
     <Fact>
     Public Sub Job3_VisualizzaSqlMostraLaQueryDellaGriglia()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Finestra.Apri()
-                            Aiuti.ApriStatistica(frm, 9, 1001)
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Dim strTesto As String = Nothing
                             Finestra.AlDialogo(Of FRMDWVISU)(Sub(f)
@@ -84,27 +77,21 @@ Public Class QueryTest
                             Assert.Contains("dwmovi.dw_anno >= @p1", strTesto)
                             Assert.Contains("-- @p1 = 2023", strTesto)
                             ' the query as shown gives the grid's rows
-                            Assert.Equal(Righe(frm).Count, CInt(Aiuti.Sql("SELECT COUNT(*) FROM (" & strTesto.Split({vbCrLf & "--"}, StringSplitOptions.None)(0) & ") q",
-                                                                          "PROVA", 2023)))
+                            Assert.Equal(Righe(frm).Count, CInt(Finestra.Sql("SELECT COUNT(*) FROM (" & strTesto.Split({vbCrLf & "--"}, StringSplitOptions.None)(0) & ") q",
+                                                                             "PROVA", 2023)))
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
-    End Sub
-
-    ''' <summary>A line of an unknown customer and article, without series: its zone, group and series are missing.</summary>
-    Friend Shared Sub RigaSenzaAnagrafiche()
-        Aiuti.Sql("INSERT INTO dwmovi (codditt, dw_tipork, dw_anno, dw_serie, dw_numdoc, dw_riga, dw_datdoc, dw_conto, dw_codart, dw_quant, dw_valore, dw_costo) " &
-                  "VALUES ('PROVA', 'A', 2024, ' ', 900, 1, DATE '2024-05-02', 99999999, 'IGNOTO', 2, 123.45, 100)")
     End Sub
 
     <Fact>
     Public Sub ModiDiVisualizzazioneEValoriMancanti()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
-                            RigaSenzaAnagrafiche()
-                            Aiuti.ApriStatistica(frm, 9, 1001)
-                            Aiuti.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docselez, "S")
-                            Aiuti.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docvalcombo, "F")
-                            Aiuti.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Serie documento", frm.xx_docselez, "S")
+                            Finestra.RigaSenzaAnagrafiche()
+                            Finestra.ApriStatistica(frm, 9, 1001)
+                            Finestra.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docselez, "S")
+                            Finestra.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Tipo documento", frm.xx_docvalcombo, "F")
+                            Finestra.Imposta(frm.grDocu, frm.grvDocu, "doc_desdimd", "Serie documento", frm.xx_docselez, "S")
                             frm.tsQvda.SelectedTabPageIndex = 2
                             ' D description, E code - description, C code (number kept as number, text), F description - code
                             Dim r As Dictionary(Of String, Object) = Righe(frm).First(Function(x) CStr(x("zona")) = "Nord" AndAlso CStr(x("gruppo_merc")) = "10 - Minuteria")
@@ -124,22 +111,22 @@ Public Class QueryTest
     Public Sub IFiltriDellaStatisticaSonoNellaWhere()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
-                            RigaSenzaAnagrafiche()
+                            Finestra.RigaSenzaAnagrafiche()
                             ' not Nord but the missing zone; not the articles starting with VITE; quantity from 1 to 10; documents of
                             ' the last ten years (a relative date)
-                            Aiuti.Sql("INSERT INTO dwfilt (codditt, fi_coddwim, fi_progr, fi_coddimd, fi_alias, fi_not, fi_null, fi_tipocond, fi_val1, fi_val2) VALUES " &
-                                      "('PROVA', 1001, 2, 22, 'Zona', 'S', 'S', ' = ', '1', ''), " &
-                                      "('PROVA', 1001, 3, 30, 'Articolo', 'S', 'N', ' Like ', 'VITE', ''), " &
-                                      "('PROVA', 1001, 4, 2, 'Quantita', 'N', 'N', ' Compreso ', '1', '10'), " &
-                                      "('PROVA', 1001, 5, 13, 'Data documento', 'N', 'N', ' >= ', '-10 anni', '')")
-                            Aiuti.ApriStatistica(frm, 9, 1001)
+                            Finestra.Sql("INSERT INTO dwfilt (codditt, fi_coddwim, fi_progr, fi_coddimd, fi_alias, fi_not, fi_null, fi_tipocond, fi_val1, fi_val2) VALUES " &
+                                         "('PROVA', 1001, 2, 22, 'Zona', 'S', 'S', ' = ', '1', ''), " &
+                                         "('PROVA', 1001, 3, 30, 'Articolo', 'S', 'N', ' Like ', 'VITE', ''), " &
+                                         "('PROVA', 1001, 4, 2, 'Quantita', 'N', 'N', ' Compreso ', '1', '10'), " &
+                                         "('PROVA', 1001, 5, 13, 'Data documento', 'N', 'N', ' >= ', '-10 anni', '')")
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Dim strWhere As String = "FROM dwmovi LEFT JOIN anagra ON an_conto = dw_conto LEFT JOIN artico ON ar_codart = dw_codart " &
                                 "WHERE dw_tipork IN ('A', 'B') AND dw_anno >= 2023 AND (NOT an_zona = 1 OR an_zona IS NULL) " &
                                 "AND NOT dw_codart LIKE 'VITE%' AND dw_quant BETWEEN 1 AND 10 AND dw_datdoc >= @p0"
                             Dim dtLimite As Date = Date.Today.AddYears(-10)
-                            Assert.Equal(CDec(Aiuti.Sql("SELECT SUM(dw_valore) " & strWhere, dtLimite)), Righe(frm).Sum(Function(r) CDec(r("fatturato"))))
-                            Assert.Equal(CInt(Aiuti.Sql("SELECT COUNT(*) FROM (SELECT DISTINCT an_zona, ar_gruppo, dw_anno " & strWhere & ") q", dtLimite)), Righe(frm).Count)
+                            Assert.Equal(CDec(Finestra.Sql("SELECT SUM(dw_valore) " & strWhere, dtLimite)), Righe(frm).Sum(Function(r) CDec(r("fatturato"))))
+                            Assert.Equal(CInt(Finestra.Sql("SELECT COUNT(*) FROM (SELECT DISTINCT an_zona, ar_gruppo, dw_anno " & strWhere & ") q", dtLimite)), Righe(frm).Count)
                             Assert.Contains(Righe(frm), Function(r) CStr(r("zona")) = "***")
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
@@ -150,10 +137,10 @@ Public Class QueryTest
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
                             ' a line of another company, and a line with every fact at zero in a group of its own
-                            Aiuti.Sql("INSERT INTO dwmovi (codditt, dw_tipork, dw_anno, dw_serie, dw_numdoc, dw_riga, dw_datdoc, dw_conto, dw_codart, dw_quant, dw_valore, dw_costo) VALUES " &
-                                      "('ALTRA', 'A', 2024, 'A', 1, 1, DATE '2024-05-02', 11010001, 'VITE-M6', 1, 1000, 0), " &
-                                      "('PROVA', 'A', 2025, 'A', 1, 1, DATE '2025-05-02', 11010001, 'VITE-M6', 1, 0, 0)")
-                            Aiuti.ApriStatistica(frm, 9, 1001)
+                            Finestra.Sql("INSERT INTO dwmovi (codditt, dw_tipork, dw_anno, dw_serie, dw_numdoc, dw_riga, dw_datdoc, dw_conto, dw_codart, dw_quant, dw_valore, dw_costo) VALUES " &
+                                         "('ALTRA', 'A', 2024, 'A', 1, 1, DATE '2024-05-02', 11010001, 'VITE-M6', 1, 1000, 0), " &
+                                         "('PROVA', 'A', 2025, 'A', 1, 1, DATE '2025-05-02', 11010001, 'VITE-M6', 1, 0, 0)")
+                            Finestra.ApriStatistica(frm, 9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Dim dt As DataTable = frm.oCleQvda.dsDwarehe.Tables("DWAREHE")
                             Dim dTotale As Decimal = Righe(frm).Sum(Function(r) CDec(r("fatturato")))
@@ -163,12 +150,10 @@ Public Class QueryTest
                             Assert.Contains(Righe(frm), Function(r) CInt(r("anno")) = 2025)
 
                             frm.tsQvda.SelectedTabPageIndex = 0
-                            Finestra.AlDialogo(Of FRMDWALIM)(Sub(f)
-                                                                 f.ckSolofsel.Checked = True
-                                                                 f.ckMultid.Checked = True
-                                                                 f.cmdOk.PerformClick()
-                                                             End Sub)
-                            frm.cmdDatiTestata.PerformClick()
+                            Finestra.AltreImpostazioni(frm, Sub(f)
+                                                                f.ckSolofsel.Checked = True
+                                                                f.ckMultid.Checked = True
+                                                            End Sub)
                             frm.tlbEscludiMovZero.PerformClick()
                             frm.tsQvda.SelectedTabPageIndex = 2
                             Assert.Equal({"zona", "gruppo_merc", "anno", "fatturato", "margine"}, dt.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
@@ -178,42 +163,4 @@ Public Class QueryTest
                         End Sub)
     End Sub
 
-End Class
-
-''' <summary>Helpers of QueryTest and DettaglioTest.</summary>
-Friend Class Aiuti
-
-    ''' <summary>The DataGridView a grid stand-in draws on.</summary>
-    Public Shared Function Vista(ByVal gr As Control) As DataGridView
-        Return gr.Controls.OfType(Of DataGridView)().First()
-    End Function
-
-    ''' <summary>Apri from the toolbar, choosing the statistic in FRMDWOPEN.</summary>
-    Public Shared Sub ApriStatistica(ByVal frm As FRMDWQVDA, ByVal nScenario As Integer, ByVal nStatistica As Integer)
-        Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
-                                             f.cbScenario.SelectedValue = CStr(nScenario)
-                                             f.cbStatistica.SelectedValue = CStr(nStatistica)
-                                             f.cmdOk.PerformClick()
-                                         End Sub)
-        frm.tlbApri.PerformClick()
-    End Sub
-
-    ''' <summary>As the user in a grid of tab 1: puts oValore in column col of the row whose strCampo is strChiave and leaves the row.</summary>
-    Public Shared Sub Imposta(ByVal gr As NTSGrid, ByVal grv As NTSGridView, ByVal strCampo As String, ByVal strChiave As String,
-                              ByVal col As NTSGridColumn, ByVal oValore As Object)
-        Dim dgv As DataGridView = Vista(gr)
-        Dim n As Integer = dgv.Rows.Cast(Of DataGridViewRow).ToList().FindIndex(Function(r) CStr(CType(r.DataBoundItem, DataRowView)(strCampo)) = strChiave)
-        Assert.True(n >= 0, strChiave)
-        Dim nCol As Integer = dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Tag Is col).Index
-        dgv.CurrentCell = dgv.Rows(n).Cells(nCol)
-        grv.SetFocusedValue(oValore)
-        dgv.CurrentCell = dgv.Rows(If(n = 0, 1, 0)).Cells(nCol)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Runs a statement on the test database (values as @p0, @p1 ...) and returns its first value.</summary>
-    Public Shared Function Sql(ByVal strSQL As String, ParamArray valori() As Object) As Object
-        Dim c As New CLDDWQVDA With {.strConnessione = New CLE__APP().Db.Connessione}
-        Return c.Scalare(strSQL, valori)
-    End Function
 End Class

@@ -6,12 +6,14 @@
 Public Class VisteTest
 
 #Region "Aiuti"
-    ''' <summary>Runs azione on the window's thread with SYTAVAN_HOME on a new folder whose host.ini is the current
-    ''' one followed by righe; the variable is given back afterwards.</summary>
-    Private Shared Sub ConCasa(ByVal azione As Action, ParamArray righe() As String)
+    ''' <summary>Runs azione on the window's thread with SYTAVAN_HOME on a new folder holding a copy of the current
+    ''' host.ini; the variable is given back afterwards.</summary>
+    Private Shared Sub ConCasa(ByVal azione As Action)
         Dim strPrima As String = Environment.GetEnvironmentVariable("SYTAVAN_HOME")
         Dim strIni As String = IO.Path.Combine(CLE__MENU.SettingsDir(), "host.ini")
-        Dim strDir As String = NuovaCasa(If(IO.File.Exists(strIni), IO.File.ReadAllLines(strIni), New String() {}).Concat(righe))
+        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "sytavan-viste-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(strDir)
+        IO.File.WriteAllLines(IO.Path.Combine(strDir, "host.ini"), If(IO.File.Exists(strIni), IO.File.ReadAllLines(strIni), New String() {}))
         Try
             Environment.SetEnvironmentVariable("SYTAVAN_HOME", strDir)
             Finestra.Esegui(azione)
@@ -21,91 +23,26 @@ Public Class VisteTest
         End Try
     End Sub
 
-    Private Shared Function NuovaCasa(ByVal righe As IEnumerable(Of String)) As String
-        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "sytavan-viste-" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(strDir)
-        IO.File.WriteAllLines(IO.Path.Combine(strDir, "host.ini"), righe.ToArray)
-        Return strDir
-    End Function
-
     ''' <summary>Opens the window again through the start (the data are not reloaded) as user strUtente of group strGruppo.</summary>
     Private Shared Function ApriCome(ByVal strUtente As String, ByVal strGruppo As String) As FRMDWQVDA
         Dim strIni As String = IO.Path.Combine(CLE__MENU.SettingsDir(), "host.ini")
         IO.File.AppendAllText(strIni, vbLf & "Utente=" & strUtente & vbLf & "Gruppo=" & strGruppo & vbLf)
-        Return Riapri()
+        Return Finestra.Riapri()
     End Function
-
-    ''' <summary>Opens the window again through the start, without reloading the data.</summary>
-    Private Shared Function Riapri() As FRMDWQVDA
-        Dim frm As FRMDWQVDA = Avvio.ApriFinestra(New String() {})
-        frm.Show()
-        Application.DoEvents()
-        Return frm
-    End Function
-
-    ''' <summary>As the user in FRMDWESCL: clicks the cell of column col in the current row and types the value.</summary>
-    Private Shared Sub Scrivi(ByVal f As FRMDWESCL, ByVal col As NTSGridColumn, ByVal strValore As String)
-        Dim dgv As DataGridView = f.grEscl.Controls.OfType(Of DataGridView).First()
-        dgv.CurrentCell = dgv.Rows(f.dcEscl.Position).Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Tag Is col).Index)
-        f.grvEscl.SetFocusedValue(strValore)
-    End Sub
 
     ''' <summary>As the user, what CheckVisNascondi asks: the "Nascondi" columns shown and "Estrai solo dati selezionati" ticked.</summary>
     Private Shared Sub AbilitaNascondi(ByVal frm As FRMDWQVDA)
         For Each col As NTSGridColumn In {frm.xx_datnascondi, frm.xx_pernascondi, frm.xx_clinascondi, frm.xx_pronascondi, frm.xx_docnascondi}
             col.Visible = True
         Next
-        Finestra.AlDialogo(Of FRMDWALIM)(Sub(f)
-                                             f.ckSolofsel.Checked = True
-                                             f.cmdOk.PerformClick()
-                                         End Sub)
-        frm.cmdDatiTestata.PerformClick()
+        Finestra.AltreImpostazioni(frm, Sub(f) f.ckSolofsel.Checked = True)
     End Sub
-
-    Private Shared Sub ApriStatistica(ByVal frm As FRMDWQVDA, ByVal nStatistica As Integer)
-        Finestra.AlDialogo(Of FRMDWOPEN)(Sub(f)
-                                             f.cbScenario.SelectedValue = "9"
-                                             f.cbStatistica.SelectedValue = CStr(nStatistica)
-                                             f.cmdOk.PerformClick()
-                                         End Sub)
-        frm.tlbApri.PerformClick()
-    End Sub
-
-    Private Shared Function Valori(ByVal gr As NTSGrid, ByVal strCampo As String) As List(Of String)
-        Return gr.Controls.OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).
-            Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)(strCampo))).ToList()
-    End Function
-
-    Private Shared Function Leggi(ByVal strSQL As String) As List(Of String)
-        Dim righe As New List(Of String)
-        Using cn As New Npgsql.NpgsqlConnection(New CLE__APP().Db.Connessione)
-            cn.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(strSQL, cn), rd As Npgsql.NpgsqlDataReader = cmd.ExecuteReader()
-                While rd.Read()
-                    righe.Add(String.Join("|", Enumerable.Range(0, rd.FieldCount).Select(Function(i) CStr(rd(i)).Trim)))
-                End While
-            End Using
-        End Using
-        Return righe
-    End Function
-
-    ''' <summary>The headers the grid of tab 3 shows.</summary>
-    Private Shared Function TitoliGriglia(ByVal frm As FRMDWQVDA) As List(Of String)
-        Return frm.grGriglia.Controls.OfType(Of DataGridView).First().Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText).ToList()
-    End Function
-
-    ''' <summary>The headers the pivot shows.</summary>
-    Private Shared Function TitoliPivot(ByVal frm As FRMDWQVDA) As List(Of String)
-        Dim dgv As DataGridView = frm.cePivt.Controls.OfType(Of DataGridView).First()
-        Return dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText).ToList()
-    End Function
 #End Region
 
     <Fact>
     Public Sub VistaEstesaSpentaNascondePannelliEPulsantiEResta()
         ConCasa(Sub()
-                    Dim frm As FRMDWQVDA = Finestra.Apri()
-                    ApriStatistica(frm, 1001)
+                    Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                     Assert.True(frm.tlbVistaEstesa.Checked)
                     Assert.True(frm.pnTabpag1.Visible)
                     Assert.True(frm.tlbLimitazioni.Visible)
@@ -117,7 +54,7 @@ Public Class VisteTest
                     Assert.False(frm.tlbNuovaCol.Visible)
                     Assert.False(frm.tlbLimitazioni.Visible)
                     frm.Close()
-                    frm = Riapri()
+                    frm = Finestra.Riapri()
                     Assert.False(frm.tlbVistaEstesa.Checked)
                     Assert.False(frm.tlbNuovo.Visible)
                     frm.tlbVistaEstesa.PerformClick()
@@ -133,11 +70,7 @@ Public Class VisteTest
     Public Sub InNuovaStatisticaLaVistaEstesaNonSiToglie()
         ConCasa(Sub()
                     Dim frm As FRMDWQVDA = Finestra.Apri()
-                    Finestra.AlDialogo(Of FRMDWSSCE)(Sub(f)
-                                                         f.cbScenario.SelectedValue = "9"
-                                                         f.cmdOk.PerformClick()
-                                                     End Sub)
-                    frm.tlbNuovo.PerformClick()
+                    Finestra.Nuovo(frm, 9)
                     frm.tlbVistaEstesa.PerformClick()
                     Assert.Equal({"In nuova statistica impossibile togliere il vista estesa. Salvare o ripristinare la statistica."}, Finestra.Messaggi)
                     Assert.True(frm.tlbVistaEstesa.Checked)
@@ -151,13 +84,13 @@ Public Class VisteTest
                     Dim frm As FRMDWQVDA = Finestra.Apri()
                     Finestra.AlDialogo(Of FRMDWESCL)(Sub(f)
                                                          f.cmdNuovo.PerformClick()
-                                                         Scrivi(f, f.dw_opnome, "mario")
+                                                         Finestra.Scrivi(f.grEscl, f.grvEscl, f.dcEscl.Position, f.dw_opnome, "mario")
                                                          f.cmdNuovo.PerformClick()
-                                                         Scrivi(f, f.dw_ruolo, "VENDITE")
+                                                         Finestra.Scrivi(f.grEscl, f.grvEscl, f.dcEscl.Position, f.dw_ruolo, "VENDITE")
                                                          f.cmdOk.PerformClick()
                                                      End Sub)
                     frm.tlbLimitazioni.PerformClick()
-                    Assert.Equal({"1|mario||S", "2||VENDITE|S"}, Leggi("SELECT dw_progr, dw_opnome, dw_ruolo, dw_escludi FROM dwescl WHERE codditt = 'PROVA' ORDER BY dw_progr"))
+                    Assert.Equal({"1|mario||S", "2||VENDITE|S"}, Finestra.Leggi("SELECT dw_progr, dw_opnome, dw_ruolo, dw_escludi FROM dwescl WHERE codditt = 'PROVA' ORDER BY dw_progr"))
                     frm.Dispose()
 
                     For Each u As String() In {New String() {"mario", "MAGAZZINO", "N"}, New String() {"luigi", "VENDITE", "N"},
@@ -177,55 +110,51 @@ Public Class VisteTest
     <Fact>
     Public Sub NascondiApplicaEResettaNonSelezionati()
         ConCasa(Sub()
-                    Dim frm As FRMDWQVDA = Finestra.Apri()
-                    ApriStatistica(frm, 1001)
-                    Dim tutti As List(Of String) = Valori(frm.grDati, "dat_desdimd")
+                    Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                    Dim tutti As List(Of String) = Finestra.Valori(frm.grDati, "dat_desdimd")
                     frm.tlbNascondiNonSelez.PerformClick()
                     Assert.Equal(1, Finestra.Messaggi.Count)
                     Assert.StartsWith("Per abilitare la possibilità di nascondere fact e dimensioni non utilizzati", Finestra.Messaggi(0))
-                    Assert.DoesNotContain("S", Valori(frm.grDati, "xx_datnascondi"))
+                    Assert.DoesNotContain("S", Finestra.Valori(frm.grDati, "xx_datnascondi"))
 
                     AbilitaNascondi(frm)
                     frm.tlbNascondiNonSelez.PerformClick()
-                    Assert.Equal(tutti, Valori(frm.grDati, "dat_desdimd"))
-                    Assert.Equal({"S", "S", "N", "S", "N"}, Valori(frm.grDati, "xx_datnascondi"))
+                    Assert.Equal(tutti, Finestra.Valori(frm.grDati, "dat_desdimd"))
+                    Assert.Equal({"S", "S", "N", "S", "N"}, Finestra.Valori(frm.grDati, "xx_datnascondi"))
                     frm.tlbApplicaImpostazioni.PerformClick()
-                    Assert.Equal({"Fatturato", "Margine"}, Valori(frm.grDati, "dat_desdimd"))
-                    Assert.Equal({"Anno"}, Valori(frm.grPer, "per_desdimd"))
-                    Assert.Equal({"Zona"}, Valori(frm.grCliFor, "cli_desdimd"))
+                    Assert.Equal({"Fatturato", "Margine"}, Finestra.Valori(frm.grDati, "dat_desdimd"))
+                    Assert.Equal({"Anno"}, Finestra.Valori(frm.grPer, "per_desdimd"))
+                    Assert.Equal({"Zona"}, Finestra.Valori(frm.grCliFor, "cli_desdimd"))
                     Assert.Equal(1, Finestra.Messaggi.Count)
 
-                    Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f) f.cmdOk.PerformClick())
-                    frm.tlbSalva.PerformClick()
-                    Assert.Contains("1001|2|S", Leggi("SELECT sv_coddwim, sv_coddimd, sv_nascondi FROM dwselvis WHERE codditt = 'PROVA'"))
-                    Assert.DoesNotContain("1001|3|S", Leggi("SELECT sv_coddwim, sv_coddimd, sv_nascondi FROM dwselvis WHERE codditt = 'PROVA'"))
+                    Finestra.Salva(frm)
+                    Assert.Contains("1001|2|S", Finestra.Leggi("SELECT sv_coddwim, sv_coddimd, sv_nascondi FROM dwselvis WHERE codditt = 'PROVA'"))
+                    Assert.DoesNotContain("1001|3|S", Finestra.Leggi("SELECT sv_coddwim, sv_coddimd, sv_nascondi FROM dwselvis WHERE codditt = 'PROVA'"))
 
-                    ApriStatistica(frm, 1001)
-                    Assert.Equal(tutti, Valori(frm.grDati, "dat_desdimd"))
-                    Assert.Equal({"S", "S", "N", "S", "N"}, Valori(frm.grDati, "xx_datnascondi"))
+                    Finestra.ApriStatistica(frm, 9, 1001)
+                    Assert.Equal(tutti, Finestra.Valori(frm.grDati, "dat_desdimd"))
+                    Assert.Equal({"S", "S", "N", "S", "N"}, Finestra.Valori(frm.grDati, "xx_datnascondi"))
                     frm.tlbResettaImpostazioni.PerformClick()
-                    Assert.DoesNotContain("S", Valori(frm.grDati, "xx_datnascondi"))
+                    Assert.DoesNotContain("S", Finestra.Valori(frm.grDati, "xx_datnascondi"))
                     Assert.True(frm.oCleQvda.DwselvisRecordIsChanged)
-                    Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f) f.cmdOk.PerformClick())
-                    frm.tlbSalva.PerformClick()
-                    Assert.Empty(Leggi("SELECT sv_coddimd FROM dwselvis WHERE codditt = 'PROVA' AND sv_coddwim = 1001"))
+                    Finestra.Salva(frm)
+                    Assert.Empty(Finestra.Leggi("SELECT sv_coddimd FROM dwselvis WHERE codditt = 'PROVA' AND sv_coddwim = 1001"))
                 End Sub)
     End Sub
 
     <Fact>
     Public Sub VisualizzaNonSelezionatiDopoApplicaLiRimostraTutti()
         Finestra.Esegui(Sub()
-                            Dim frm As FRMDWQVDA = Finestra.Apri()
-                            ApriStatistica(frm, 1001)
-                            Dim tutti As List(Of String) = Valori(frm.grDati, "dat_desdimd")
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                            Dim tutti As List(Of String) = Finestra.Valori(frm.grDati, "dat_desdimd")
                             AbilitaNascondi(frm)
                             frm.tlbNascondiNonSelez.PerformClick()
                             frm.tlbApplicaImpostazioni.PerformClick()
-                            Assert.Equal({"Fatturato", "Margine"}, Valori(frm.grDati, "dat_desdimd"))
+                            Assert.Equal({"Fatturato", "Margine"}, Finestra.Valori(frm.grDati, "dat_desdimd"))
                             frm.tlbDenascondiNonSelez.PerformClick()
                             frm.tlbApplicaImpostazioni.PerformClick()
-                            Assert.Equal(tutti, Valori(frm.grDati, "dat_desdimd"))
-                            Assert.DoesNotContain("S", Valori(frm.grDati, "xx_datnascondi"))
+                            Assert.Equal(tutti, Finestra.Valori(frm.grDati, "dat_desdimd"))
+                            Assert.DoesNotContain("S", Finestra.Valori(frm.grDati, "xx_datnascondi"))
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
     End Sub
@@ -233,26 +162,25 @@ Public Class VisteTest
     <Fact>
     Public Sub UsaDescrizioneCampiCambiaLeIntestazioniDiGrigliaEPivot()
         ConCasa(Sub()
-                    Dim frm As FRMDWQVDA = Finestra.Apri()
-                    ApriStatistica(frm, 1001)
+                    Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                     Assert.True(frm.tlbUsaDescrizioneCampiInCaption.Down)
                     frm.tsQvda.SelectedTabPageIndex = 2
-                    Assert.Contains("Fatturato", TitoliGriglia(frm))
-                    Assert.Contains("Gruppo merceologico", TitoliGriglia(frm))
+                    Assert.Contains("Fatturato", Finestra.Celle(frm.grGriglia)(0))
+                    Assert.Contains("Gruppo merceologico", Finestra.Celle(frm.grGriglia)(0))
                     frm.tsQvda.SelectedTabPageIndex = 3
-                    Assert.Contains("Fatturato", String.Join(";", TitoliPivot(frm)))
+                    Assert.Contains("Fatturato", String.Join(";", Finestra.Celle(frm.cePivt)(0)))
                     frm.tsQvda.SelectedTabPageIndex = 0
                     frm.tlbUsaDescrizioneCampiInCaption.PerformClick()
                     Assert.False(frm.oCleQvda.bUsaDescrizioneCampiInCaption)
                     frm.tsQvda.SelectedTabPageIndex = 2
-                    Assert.Contains("fatturato", TitoliGriglia(frm))
-                    Assert.Contains("gruppo_merc", TitoliGriglia(frm))
-                    Assert.DoesNotContain("Fatturato", TitoliGriglia(frm))
+                    Assert.Contains("fatturato", Finestra.Celle(frm.grGriglia)(0))
+                    Assert.Contains("gruppo_merc", Finestra.Celle(frm.grGriglia)(0))
+                    Assert.DoesNotContain("Fatturato", Finestra.Celle(frm.grGriglia)(0))
                     frm.tsQvda.SelectedTabPageIndex = 3
-                    Assert.Contains("fatturato", String.Join(";", TitoliPivot(frm)))
-                    Assert.DoesNotContain("Fatturato", String.Join(";", TitoliPivot(frm)))
+                    Assert.Contains("fatturato", String.Join(";", Finestra.Celle(frm.cePivt)(0)))
+                    Assert.DoesNotContain("Fatturato", String.Join(";", Finestra.Celle(frm.cePivt)(0)))
                     frm.Close()
-                    frm = Riapri()
+                    frm = Finestra.Riapri()
                     Assert.False(frm.tlbUsaDescrizioneCampiInCaption.Down)
                     Assert.False(frm.oCleQvda.bUsaDescrizioneCampiInCaption)
                 End Sub)
@@ -261,8 +189,7 @@ Public Class VisteTest
     <Fact>
     Public Sub EsciConModificheSalvaEConservaLeImpostazioni()
         ConCasa(Sub()
-                    Dim frm As FRMDWQVDA = Finestra.Apri()
-                    ApriStatistica(frm, 1001)
+                    Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                     frm.edStatistica.Text = "Fatturato rivisto"
                     frm.pnDati.Width = 300
                     frm.tlbEseguiSommaTotaliColonneCalcolate.PerformClick()
@@ -275,8 +202,8 @@ Public Class VisteTest
                     frm.tlbEsci.PerformClick()
                     Assert.True(bSalvaChiesto)
                     Assert.False(frm.Visible)
-                    Assert.Equal({"Fatturato rivisto"}, Leggi("SELECT tb_desdwim FROM tabdwim WHERE codditt = 'PROVA' AND tb_coddwim = 1001"))
-                    frm = Riapri()
+                    Assert.Equal({"Fatturato rivisto"}, Finestra.Leggi("SELECT tb_desdwim FROM tabdwim WHERE codditt = 'PROVA' AND tb_coddwim = 1001"))
+                    frm = Finestra.Riapri()
                     Assert.Equal(300, frm.pnDati.Width)
                     Assert.True(frm.tlbEseguiSommaTotaliColonneCalcolate.Down)
                     Assert.True(frm.oCleQvda.bFissaDimensioniRighePivot)
@@ -287,8 +214,7 @@ Public Class VisteTest
     <Fact>
     Public Sub ChiudereAnnullandoIlSalvataggioLasciaLaFinestraAperta()
         ConCasa(Sub()
-                    Dim frm As FRMDWQVDA = Finestra.Apri()
-                    ApriStatistica(frm, 1001)
+                    Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                     frm.edStatistica.Text = "Da non perdere"
                     Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f) f.cmdAnnulla.PerformClick())
                     frm.Close()
@@ -297,7 +223,7 @@ Public Class VisteTest
                     frm.tlbEsci.PerformClick()
                     Assert.True(frm.Visible)
                     Assert.Equal("Da non perdere", frm.edStatistica.Text)
-                    Assert.Equal({"Fatturato per zona e gruppo"}, Leggi("SELECT tb_desdwim FROM tabdwim WHERE codditt = 'PROVA' AND tb_coddwim = 1001"))
+                    Assert.Equal({"Fatturato per zona e gruppo"}, Finestra.Leggi("SELECT tb_desdwim FROM tabdwim WHERE codditt = 'PROVA' AND tb_coddwim = 1001"))
                     Assert.Empty(Finestra.Messaggi)
                 End Sub)
     End Sub
