@@ -51,7 +51,10 @@ Public Class Finestra
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        t.Join()
+        If Not t.Join(TimeSpan.FromMinutes(2)) Then
+            ' a dialog nobody answers: fail with the forms still open instead of waiting for ever
+            Throw New TimeoutException("Test fermo; finestre aperte: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & If(f.Modal, " (modale)", ""))))
+        End If
         If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
     End Sub
 
