@@ -659,8 +659,13 @@ Namespace SytaVan
             End Set
         End Property
 
+        ''' <summary>When set (by a test), chooses the file instead of the user ("" cancels).</summary>
+        Public Shared Risposta As Func(Of String)
+
         Public Overridable Function ShowDialog() As DialogResult
-            Return m_dlg.ShowDialog()
+            If Risposta Is Nothing Then Return m_dlg.ShowDialog()
+            m_dlg.FileName = Risposta()
+            Return If(m_dlg.FileName = "", DialogResult.Cancel, DialogResult.OK)
         End Function
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)

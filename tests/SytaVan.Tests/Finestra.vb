@@ -64,6 +64,7 @@ Public Class Finestra
         Messaggi.Clear()
         Risposte.Clear()
         RisposteTesto.Clear()
+        NTSSaveFileDialog.Risposta = Nothing
         CLE__APP.RispostaTesto = Function(testo, proposta)
                                      Messaggi.Add(testo)
                                      Return If(RisposteTesto.Count > 0, RisposteTesto.Dequeue(), proposta)

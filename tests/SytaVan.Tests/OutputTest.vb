@@ -18,28 +18,13 @@ Public Class OutputTest
         Return strDir
     End Function
 
-    ''' <summary>Answers the next save dialog with strFile, as the user typing the name and pressing Save.</summary>
+    ''' <summary>Answers the next save dialog with strFile, as the user choosing that file.</summary>
     Private Shared Sub SalvaCome(ByVal strFile As String)
-        Dim t As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.GetType().Name = "DialogForm")
-                               If f Is Nothing Then Return
-                               t.Dispose()
-                               Dim controlli As List(Of Control) = Tutti(f)
-                               controlli.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
-                               controlli.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
-                           End Sub
-        t.Start()
+        NTSSaveFileDialog.Risposta = Function()
+                                         NTSSaveFileDialog.Risposta = Nothing
+                                         Return strFile
+                                     End Function
     End Sub
-
-    Private Shared Function Tutti(ByVal c As Control) As List(Of Control)
-        Dim l As New List(Of Control)
-        For Each x As Control In c.Controls
-            l.Add(x)
-            l.AddRange(Tutti(x))
-        Next
-        Return l
-    End Function
 
     ''' <summary>The numbers a DataGridView shows, row by row, as text.</summary>
     Private Shared Function Numeri(ByVal ctl As Control) As List(Of String)
@@ -126,7 +111,7 @@ Public Class OutputTest
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             Dim strDir As String = Cartella()
                             frm.tsQvda.SelectedTabPageIndex = 2
-                            SalvaCome(Path.Combine(strDir, "griglia"))
+                            SalvaCome(Path.Combine(strDir, "griglia.xls"))
                             frm.tlbStampaExcel.PerformClick()
                             Assert.Equal(Numeri(frm.grGriglia), NumeriExcel(Path.Combine(strDir, "griglia.xls")))
                             SalvaCome(Path.Combine(strDir, "griglia.rtf"))
@@ -164,7 +149,7 @@ Public Class OutputTest
                             Next
 
                             frm.tsQvda.SelectedTabPageIndex = 6
-                            SalvaCome(Path.Combine(strDir, "grafico"))
+                            SalvaCome(Path.Combine(strDir, "grafico.pdf"))
                             frm.tlbEsportaPdf.PerformClick()
                             Dim nFigure As Integer
                             TestiPdf(Path.Combine(strDir, "grafico.pdf"), nFigure)
