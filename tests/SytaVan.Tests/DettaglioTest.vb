@@ -73,15 +73,26 @@ Public Class DettaglioTest
                             frm.tsQvda.SelectedTabPageIndex = 3
                             Finestra.FuocoSu(frm, "Valore ordinato", "11010001 - Rossi Mario s.n.c.")
                             Dim strChiave As String = ""
+                            Dim strExcel As String = IO.Path.Combine(CLE__MENU.SettingsDir(), "dettaglio-" & Guid.NewGuid().ToString("N") & ".xls")
+                            Dim nRighe As Integer
                             Dim righe As Func(Of DataTable) = AlDettaglio(Sub(f)
                                                                               Dim r As DataRow = f.grvDett.NTSGetCurrentDataRow()
                                                                               strChiave = "APRI;" & CStr(r("tipo_record")) & ";" & CInt(r("anno")).ToString("0000") & ";" &
                                                                                   CStr(r("serie_doc")) & ";" & CInt(r("numero_doc")).ToString("000000000") & ";"
                                                                               f.tlbDocumenti.PerformClick()
                                                                               f.tlbNavigazione.PerformClick()
+                                                                              ' Excel export and print preview of the detail rows
+                                                                              nRighe = f.dsDett.Tables("TABELLA").Rows.Count
+                                                                              NTSSaveFileDialog.Risposta = Function() strExcel
+                                                                              f.tlbExcel.PerformClick()
+                                                                              f.tlbStampaVideo.PerformClick()
                                                                           End Sub)
                             DoppioClic(frm)
-                            Assert.Equal(2, Finestra.Messaggi.Count)
+                            Using fs As New IO.FileStream(strExcel, IO.FileMode.Open, IO.FileAccess.Read)
+                                Assert.Equal(nRighe, NPOI.SS.UserModel.WorkbookFactory.Create(fs).GetSheetAt(0).LastRowNum)
+                            End Using
+                            Assert.Equal(3, Finestra.Messaggi.Count)
+                            Assert.True(IO.File.Exists(Finestra.Messaggi(2).Split("|"c)(1)), Finestra.Messaggi(2))
                             Assert.Contains("BSORGSOR", Finestra.Messaggi(0))
                             Assert.EndsWith("Chiave: " & strChiave, Finestra.Messaggi(0))
                             Assert.Contains("BS__FLDO", Finestra.Messaggi(1))
