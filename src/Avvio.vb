@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The start: does the host menu's part. It creates the application and the menu, then opens FRMDWQVDA as the
-''' menu opens a child (New, Init, Show) and runs the message loop until the window closes.
+''' menu opens a child (New, Init) and runs the message loop, which shows it, until the window closes.
 ''' Command line, as the host hands them in: /batch FILE (oApp.Batch, oApp.AvvioProgrammaParametri = FILE) and
 ''' /param "APRI;code[;alias]" (CLE__CLDP.strParam).
 ''' </summary>
@@ -9,7 +9,6 @@ Public Module Avvio
         Application.EnableVisualStyles()
         Dim frm As FRMDWQVDA = ApriFinestra(args)
         If frm Is Nothing Then Return 1
-        frm.Show()
         Application.Run(frm)
         Return 0
     End Function

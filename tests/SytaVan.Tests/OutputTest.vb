@@ -205,8 +205,9 @@ Public Class OutputTest
                             Assert.Equal({"Statistica=1001", "Export=PIVOT", "Dir=" & strDir}, File.ReadAllLines(strBub))
                             frm.Close()
 
-                            frm = Finestra.Apri("/batch", strBub)
-                            Assert.False(frm.Visible)
+                            ' The start, as the scheduler runs it: the PDF is written and the process ends cleanly.
+                            Finestra.Messaggi.Clear()
+                            Assert.Equal(0, Avvio.Main({"/batch", strBub}))
                             Dim testi As List(Of String) = TestiPdf(Path.Combine(strDir, STATISTICA & "_Pivot.pdf"))
                             Assert.Contains(NTSXXPIVT.TOTALE_GENERALE, testi)
                             Assert.Empty(Finestra.Messaggi)
