@@ -366,10 +366,10 @@ Namespace SytaVan
             Return True
         End Function
 
-        ''' <summary>Gives the control back the state the rules allow: with no rules, visible and enabled.</summary>
+        ''' <summary>Gives the control back the visibility (bSoloRegole True) or the enabling (False) the rules allow:
+        ''' with no rules, visible or enabled; the other property stays as it is.</summary>
         Public Overridable Sub GctlSetVisEnab(ByVal ctl As Object, ByVal bSoloRegole As Boolean)
-            ctl.Visible = True
-            ctl.Enabled = True
+            If bSoloRegole Then ctl.Visible = True Else ctl.Enabled = True
         End Sub
 
         ''' <summary>Ends the edit of the control that has the focus, so its value reaches its binding.</summary>

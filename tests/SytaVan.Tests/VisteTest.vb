@@ -81,7 +81,7 @@ Public Class VisteTest
     <Fact>
     Public Sub LimitazioniTolgonoLaVistaEstesaAgliEsclusiNonAmministratori()
         ConCasa(Sub()
-                    Dim frm As FRMDWQVDA = Finestra.Apri()
+                    Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                     Finestra.AlDialogo(Of FRMDWESCL)(Sub(f)
                                                          f.cmdNuovo.PerformClick()
                                                          Finestra.Scrivi(f.grEscl, f.grvEscl, f.dcEscl.Position, f.dw_opnome, "mario")
@@ -101,6 +101,11 @@ Public Class VisteTest
                         Assert.True(bEstesa = frm.tlbVistaEstesa.Visible, u(0) & "/" & u(1))
                         Assert.True(bEstesa = frm.tlbNuovo.Visible, u(0) & "/" & u(1))
                         Assert.True(bEstesa = frm.tlbLimitazioni.Visible, u(0) & "/" & u(1))
+                        ' Opening a statistic enables the commands, and gives none of them back to a limited user.
+                        Finestra.ApriStatistica(frm, 9, 1001)
+                        For Each it As DevExpress.XtraBars.BarItem In {frm.tlbLimitazioni, frm.tlbSchedula, frm.tlbImpostazioni, frm.tlbNuovoFiltro, frm.tlbNuovaCol}
+                            Assert.True(bEstesa = it.Visible, u(0) & "/" & u(1) & ": " & it.Caption)
+                        Next
                         frm.Dispose()
                     Next
                     Assert.Empty(Finestra.Messaggi)
