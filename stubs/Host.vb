@@ -295,6 +295,11 @@ Namespace SytaVan
         Private Shared ReadOnly listAperte As New List(Of FRM__CHIL)
         Private bAttivato As Boolean
 
+        ' The host's child forms see their controls' keys first: their KeyDown handlers expect it (F5 opens the zoom).
+        Public Sub New()
+            KeyPreview = True
+        End Sub
+
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             listAperte.Add(Me)
             MyBase.OnLoad(e)

@@ -48,12 +48,12 @@ Public Class FiltriTest
         NuovoFiltro(frm, frm.grCliFor, frm.cli_desdimd, "cli_desdimd", "Zona", azione, bOk)
     End Sub
 
-    ''' <summary>As the user: F5 on value 1 of the filter dialog, then poi (which closes it). It runs after the dialog's
+    ''' <summary>As the user: F5 pressed in value 1 of the filter dialog, then poi (which closes it). It runs after the dialog's
     ''' current handler, as a key the user presses would, so that the look-up it opens can be answered too.</summary>
     Private Shared Sub F5(ByVal f As FRMDWINFI, ByVal poi As Action)
         f.BeginInvoke(Sub()
                           f.edValore1.Select()
-                          f.FRMDWINFI_KeyDown(f, New KeyEventArgs(Keys.F5))
+                          Finestra.Tasto(f.edValore1, Keys.F5)
                           poi()
                       End Sub)
     End Sub

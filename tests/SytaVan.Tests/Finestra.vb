@@ -244,6 +244,15 @@ Public Class Finestra
         Return dgv.CurrentCell
     End Function
 
+    ''' <summary>As the user: presses a key in control ctl; the key message reaches the control as the window system
+    ''' sends it (no focus can be given to a window under Xvfb without a window manager), so the form sees it first.</summary>
+    Public Shared Sub Tasto(ByVal ctl As Control, ByVal tasto As Keys)
+        Const WM_KEYDOWN As Integer = &H100
+        Dim m As Message = Message.Create(ctl.Handle, WM_KEYDOWN, New IntPtr(tasto), IntPtr.Zero)
+        Dim args() As Object = {m}
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, args)
+    End Sub
+
     ''' <summary>The captions of every tool strip item of the form, menus included.</summary>
     Public Shared Function VociToolbar(ByVal ctl As Control) As List(Of String)
         Dim voci As New List(Of String)
