@@ -240,7 +240,8 @@ Namespace SytaVan
         End Sub
     End Class
 
-    ''' <summary>A number editor: on leaving, the text is checked against the range and shown with NTSFormat.</summary>
+    ''' <summary>A number editor: on leaving, the text is checked against the range and shown with NTSFormat; an empty
+    ''' text becomes 0, or the bound of the range nearest to it.</summary>
     Public Class NTSTextBoxNum
         Inherits NTSTextBox
 
@@ -282,7 +283,7 @@ Namespace SytaVan
         Protected Overrides Sub OnValidating(ByVal e As CancelEventArgs)
             Dim d As Decimal
             If Text.Trim = "" Then
-                Text = 0D.ToString(NTSFormat)
+                Text = Math.Min(Math.Max(0D, m_dMin), m_dMax).ToString(NTSFormat)
             ElseIf Decimal.TryParse(Text, NumberStyles.Number, CultureInfo.CurrentCulture, d) AndAlso d >= m_dMin AndAlso d <= m_dMax Then
                 Text = d.ToString(NTSFormat)
             Else

@@ -106,6 +106,27 @@ Public Class OutputTest
     End Sub
 
     <Fact>
+    Public Sub StampaRidimensionataConPercentualeVuotaUsaIlMinimo()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
+                            frm.tsQvda.SelectedTabPageIndex = 3
+                            Finestra.AlDialogo(Of FRMDWPRNT)(Sub(f)
+                                                                 f.ckPivot.Checked = True
+                                                                 f.ckGrafico.Checked = False
+                                                                 f.opRidimensiona.Checked = True
+                                                                 f.edPerc.Select()
+                                                                 f.edPerc.Text = ""
+                                                                 f.cmdOk.Select()
+                                                                 Assert.Equal("25", f.edPerc.Text)
+                                                                 f.cmdOk.PerformClick()
+                                                             End Sub)
+                            frm.tlbStampa.PerformClick()
+                            Assert.Contains("Pagina: 1 di 1", TestiPdf(FileStampa()))
+                            Assert.Empty(Finestra.Messaggi)
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Job2_IFileEsportatiHannoIValoriDelloSchermo()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
