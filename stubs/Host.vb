@@ -377,11 +377,14 @@ Namespace SytaVan
             If bSoloRegole Then ctl.Visible = True Else ctl.Enabled = True
         End Sub
 
-        ''' <summary>Ends the edit of the control that has the focus, so its value reaches its binding.</summary>
+        ''' <summary>Ends the edit of the control that has the focus, so its value reaches its binding; a value equal to
+        ''' the one in the data is no change, and is not written.</summary>
         Public Overridable Sub ValidaLastControl()
             Dim c As Control = NTSFindControlForZoom()
             If c Is Nothing Then Return
             For Each b As Binding In c.DataBindings
+                Dim drv As DataRowView = If(b.BindingManagerBase.Position >= 0, TryCast(b.BindingManagerBase.Current, DataRowView), Nothing)
+                If drv IsNot Nothing AndAlso NTSCStr(CallByName(c, b.PropertyName, CallType.Get)) = NTSCStr(drv(b.BindingMemberInfo.BindingField)) Then Continue For
                 b.WriteValue()
             Next
         End Sub

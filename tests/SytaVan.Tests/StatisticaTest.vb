@@ -113,6 +113,31 @@ Public Class StatisticaTest
     End Sub
 
     <Fact>
+    Public Sub DopoSalvaLaDescrizioneInvariataNonChiedeDiSalvareAncora()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = NuovaFatturatoPerZona()
+                            ' As the user: types the description and saves, the description box keeping the focus.
+                            frm.edStatistica.Select()
+                            frm.edStatistica.Text = "Fatturato per zona"
+                            Finestra.Salva(frm)
+                            Dim nRichieste As Integer = 0
+                            Finestra.AlDialogo(Of FRMDWAGGG)(Sub(f)
+                                                                 nRichieste += 1
+                                                                 f.cmdAnnulla.PerformClick()
+                                                             End Sub)
+                            Finestra.ApriStatistica(frm, 9, 1001)
+                            Assert.Equal(0, nRichieste)
+                            Assert.Equal("Fatturato per zona e gruppo", frm.edStatistica.Text)
+                            ' A real edit of the description still asks (and Annulla keeps the statistic).
+                            frm.edStatistica.Select()
+                            frm.edStatistica.Text = "Modificata"
+                            Finestra.ApriStatistica(frm, 9, 1002)
+                            Assert.Equal(1, nRichieste)
+                            Assert.Equal("Modificata", frm.edStatistica.Text)
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ApriElencaLeStatisticheDelloScenarioERipristinaLeScelte()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
