@@ -574,6 +574,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End If
         End Sub
 
+        ' As the host's grid: a row edited and left is ended also when the focus leaves the grid (False keeps it pending).
+        Private Sub m_dgv_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles m_dgv.Leave
+            m_dgv_RowLeaving(sender, New CancelEventArgs)
+        End Sub
+
         Private Sub m_dgv_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles m_dgv.CellBeginEdit
             Dim row As DataGridViewRow = m_dgv.Rows(e.RowIndex)
             Dim drv As DataRowView = If(row.IsNewRow, Nothing, TryCast(row.DataBoundItem, DataRowView))

@@ -138,6 +138,28 @@ Public Class StatisticaTest
     End Sub
 
     <Fact>
+    Public Sub LeDimensioniTengonoLOrdineInCuiSiScelgonoPassandoDaUnaGrigliaAllAltra()
+        Finestra.Esegui(Sub()
+                            Dim frm As FRMDWQVDA = Finestra.Apri()
+                            Finestra.Nuovo(frm, 9)
+                            Finestra.Imposta(frm.grDati, frm.grvDati, "dat_desdimd", "Fatturato", frm.xx_datselez, "S")
+                            ' As the user: ticks Zona, then Anno in another grid, then types the description; the focus
+                            ' leaves each grid with its row still edited.
+                            For Each scelta In {Tuple.Create(frm.grCliFor, frm.grvCliFor, "cli_desdimd", "Zona", frm.xx_cliselez),
+                                                Tuple.Create(frm.grPer, frm.grvPer, "per_desdimd", "Anno", frm.xx_perselez)}
+                                Finestra.Vista(scelta.Item1).Focus()
+                                Finestra.Scrivi(scelta.Item1, scelta.Item2, Finestra.Riga(scelta.Item1, scelta.Item3, scelta.Item4), scelta.Item5, "S")
+                            Next
+                            frm.edStatistica.Select()
+                            frm.edStatistica.Text = "Fatturato per zona e anno"
+                            frm.tsQvda.SelectedTabPageIndex = 2
+                            Assert.Equal({"Zona", "Anno", "Fatturato"}, Finestra.Celle(frm.grGriglia)(0))
+                            Finestra.Salva(frm)
+                            Assert.Equal({"3|", "10|2", "22|1"}, Finestra.Leggi("SELECT dm_coddimd, dm_order FROM dwimdim WHERE dm_coddwim = 1003 ORDER BY dm_coddimd"))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ApriElencaLeStatisticheDelloScenarioERipristinaLeScelte()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
