@@ -284,6 +284,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private m_oLastRow As Object
         Private m_oLastColumn As GridColumn
         Private m_oEditStartValue As Object = s_oNoEdit
+        Private WithEvents m_oMenuColonne As New ContextMenuStrip
         ''' <summary>The user (or SetFocusedValue) changed the current row since it was last saved or restored.</summary>
         Protected m_bRowDirty As Boolean
 
@@ -541,6 +542,23 @@ Namespace DevExpress.XtraGrid.Views.Grid
             dgvCol.ReadOnly = Not column.CanEdit()
             dgvCol.SortMode = If(CanSortColumn(column), DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
             column.ConfigureGridViewColumn(dgvCol)
+            dgvCol.HeaderCell.ContextMenuStrip = m_oMenuColonne
+        End Sub
+
+        ' As the host's column chooser: the menu of a column header lists the hidden columns; choosing one shows it.
+        Private Sub m_oMenuColonne_Opening(ByVal sender As Object, ByVal e As CancelEventArgs) Handles m_oMenuColonne.Opening
+            m_oMenuColonne.Items.Clear()
+            For Each col As GridColumn In m_oColumns.Where(Function(c) Not c.Visible)
+                Dim nascosta As GridColumn = col
+                m_oMenuColonne.Items.Add(If(col.Caption <> "", col.Caption, col.FieldName), Nothing, Sub() nascosta.Visible = True)
+            Next
+            e.Cancel = m_oMenuColonne.Items.Count = 0
+        End Sub
+
+        ' Mono's DataGridView does not open a header's menu itself: a right click on a header opens it.
+        Private Sub m_dgv_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles m_dgv.MouseUp
+            Dim hit As DataGridView.HitTestInfo = m_dgv.HitTest(e.X, e.Y)
+            If e.Button = MouseButtons.Right AndAlso hit.Type = DataGridViewHitTestType.ColumnHeader Then m_dgv.Columns(hit.ColumnIndex).HeaderCell.ContextMenuStrip.Show(m_dgv, e.Location)
         End Sub
 
         ''' <summary>
@@ -1189,7 +1207,7 @@ Namespace SytaVan
     End Class
 
     ''' <summary>
-    ''' The host's grid view: rows are edited in place and saved one at a time. Leaving a changed row raises
+    ''' The host's grid view: rows are edited in place and saved one at a time. Leaving a changed row (or the grid) raises
     ''' NTSBeforeRowUpdate (Allow = False keeps the row focused with its changes pending).
     ''' </summary>
     Partial Public Class NTSGridView

@@ -244,13 +244,22 @@ Public Class Finestra
         Return dgv.CurrentCell
     End Function
 
-    ''' <summary>As the user: presses a key in control ctl; the key message reaches the control as the window system
-    ''' sends it (no focus can be given to a window under Xvfb without a window manager), so the form sees it first.</summary>
-    Public Shared Sub Tasto(ByVal ctl As Control, ByVal tasto As Keys)
-        Const WM_KEYDOWN As Integer = &H100
-        Dim m As Message = Message.Create(ctl.Handle, WM_KEYDOWN, New IntPtr(tasto), IntPtr.Zero)
-        Dim args() As Object = {m}
+    ''' <summary>A message of the window system to control ctl, handled as the control handles the ones it receives (no
+    ''' focus can be given to a window under Xvfb without a window manager, so keys and clicks are not sent through X).</summary>
+    Private Shared Sub Invia(ByVal ctl As Control, ByVal nMsg As Integer, ByVal nWParam As Integer, ByVal nLParam As Integer)
+        Dim args() As Object = {Message.Create(ctl.Handle, nMsg, New IntPtr(nWParam), New IntPtr(nLParam))}
         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, args)
+    End Sub
+
+    ''' <summary>As the user: presses a key in control ctl (so the form sees it first).</summary>
+    Public Shared Sub Tasto(ByVal ctl As Control, ByVal tasto As Keys)
+        Invia(ctl, &H100, tasto, 0)
+    End Sub
+
+    ''' <summary>As the user: a right click at point p of control ctl (button down, then up).</summary>
+    Public Shared Sub ClicDestro(ByVal ctl As Control, ByVal p As Drawing.Point)
+        Invia(ctl, &H204, 2, (p.Y << 16) Or p.X)
+        Invia(ctl, &H205, 0, (p.Y << 16) Or p.X)
     End Sub
 
     ''' <summary>The captions of every tool strip item of the form, menus included.</summary>

@@ -30,10 +30,15 @@ Public Class VisteTest
         Return Finestra.Riapri()
     End Function
 
-    ''' <summary>As the user, what CheckVisNascondi asks: the "Nascondi" columns shown and "Estrai solo dati selezionati" ticked.</summary>
+    ''' <summary>As the user, what CheckVisNascondi asks: the "Nascondi" columns shown (from the menu of a column header of
+    ''' each grid) and "Estrai solo dati selezionati" ticked.</summary>
     Private Shared Sub AbilitaNascondi(ByVal frm As FRMDWQVDA)
-        For Each col As NTSGridColumn In {frm.xx_datnascondi, frm.xx_pernascondi, frm.xx_clinascondi, frm.xx_pronascondi, frm.xx_docnascondi}
-            col.Visible = True
+        For Each gr As NTSGrid In {frm.grDati, frm.grPer, frm.grCliFor, frm.grPro, frm.grDocu}
+            Dim dgv As DataGridView = Finestra.Vista(gr)
+            Finestra.ClicDestro(dgv, dgv.GetCellDisplayRectangle(1, -1, False).Location + New Drawing.Size(5, 5))
+            Dim menu As ContextMenuStrip = dgv.Columns(1).HeaderCell.ContextMenuStrip
+            Assert.True(menu.Visible)
+            menu.Items.Cast(Of ToolStripItem).Single(Function(it) it.Text = "Nascondi").PerformClick()
         Next
         Finestra.AltreImpostazioni(frm, Sub(f) f.ckSolofsel.Checked = True)
     End Sub
