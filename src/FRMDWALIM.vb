@@ -131,6 +131,7 @@ Partial Public Class FRMDWALIM
 
             ' Only an exact "S" loads as checked. Empty or any other value shows unchecked and is
             ' saved back as "N" on Ok.
+            bSolofselPrec = (oCleQvda.strAlimSolofsel = "S")
             ckSolofsel.Checked = IIf(oCleQvda.strAlimSolofsel = "S", True, False)
             ckMultid.Checked = IIf(oCleQvda.strAlimMultid = "S", True, False)
             edDwimnote.Text = oCleQvda.strAlimDwimnote

@@ -65,14 +65,20 @@ Public Class StatisticaTest
                             frm.edStatistica.Text = "Fatturato per zona"
                             Finestra.AltreImpostazioni(frm, Sub(f)
                                                                 f.ckMultid.Checked = True
+                                                                f.ckSolofsel.Checked = True
                                                                 f.edDwimnote.Text = "Nota di prova"
                                                             End Sub)
-                            Dim bMultid As Boolean = False, strNote As String = ""
+                            ' With a calculated column the flag can no longer change, but it still loads as stored.
+                            Finestra.NuovaColonna(frm, "doppio", "fatturato", "+", "fatturato", "N")
+                            frm.tsQvda.SelectedTabPageIndex = 0
+                            Dim bMultid As Boolean = False, bSolofsel As Boolean = False, strNote As String = ""
                             Finestra.AltreImpostazioni(frm, Sub(f)
                                                                 bMultid = f.ckMultid.Checked
+                                                                bSolofsel = f.ckSolofsel.Checked
                                                                 strNote = f.edDwimnote.Text
                                                             End Sub, False)
                             Assert.True(bMultid)
+                            Assert.True(bSolofsel)
                             Assert.Equal("Nota di prova", strNote)
 
                             Dim dt As DataTable = frm.oCleQvda.dsTabdimeShared.Tables("TABDIME")
