@@ -444,8 +444,8 @@ Public Class FRMDWCALC
                     ' from the calculation list.
                     cbTipo.SelectedValue = "+"
                     cbPerc.SelectedValue = "N"
-                    cbAlias1.SelectedIndex = 0
-                    cbAlias2.SelectedIndex = 0
+                    If cbAlias1.Items.Count > 0 Then cbAlias1.SelectedIndex = 0
+                    If cbAlias2.Items.Count > 0 Then cbAlias2.SelectedIndex = 0
 
                     GctlSetVisEnab(edAlias, False)
                     ' "N" is the only field type that keeps the decimals editable, so the default
