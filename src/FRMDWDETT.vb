@@ -267,7 +267,7 @@ Partial Public Class FRMDWDETT
                         End If
                     End With
 
-                    Me.SetVarNTSGridColumn(nColIndex)
+                    Me.SetVarNTSGridColumn(Me.listDett.Count - 1)
                 End If
 
             Next

@@ -37,11 +37,14 @@ Public Class DettaglioTest
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             Dim cella As DataGridViewCell = Finestra.FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")
-                            Dim righe As Func(Of DataTable) = AlDettaglio(Nothing)
+                            Dim allineamento As DataGridViewContentAlignment
+                            Dim righe As Func(Of DataTable) = AlDettaglio(Sub(f) allineamento = Finestra.Vista(f.grDett).Columns("fatturato").DefaultCellStyle.Alignment)
                             DoppioClic(frm)
                             Assert.Equal(CInt(Finestra.Sql("SELECT COUNT(*) FROM dwmovi JOIN anagra ON an_conto = dw_conto JOIN artico ON ar_codart = dw_codart " &
                                                            "WHERE dw_tipork IN ('A', 'B') AND an_zona = 1 AND ar_gruppo = 10 AND dw_anno = 2023")), righe().Rows.Count)
                             Assert.Equal(CDec(cella.Value), Somma(righe(), "fatturato"))
+                            ' Fatturato follows columns the detail hides, and is still shown as a number.
+                            Assert.Equal(DataGridViewContentAlignment.MiddleRight, allineamento)
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
     End Sub
