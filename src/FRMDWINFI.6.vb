@@ -92,8 +92,8 @@ Partial Public Class FRMDWINFI
                             dsWrkGenerica = New DataSet()
                             If oCleQvda.GetTabaext(dsWrkGenerica) Then
                                 dttFcmb = New DataTable()
-                                dttFcmb.Columns.Add("val", GetType(String))
                                 dttFcmb.Columns.Add("cod", GetType(String))
+                                dttFcmb.Columns.Add("val", GetType(String))
 
                                 With dsWrkGenerica.Tables("TABAEXT").Rows(0)
                                     ' Letter sets per dimension: 94 uses A to L without J and K,
