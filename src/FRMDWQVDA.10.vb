@@ -89,8 +89,8 @@ Partial Public Class FRMDWQVDA
                             ' If GetTabaext fails, no list is built and dttFcmb stays Nothing.
                             If oCleQvda.GetTabaext(dstTabaext) Then
                                 dttFcmb = New DataTable()
-                                dttFcmb.Columns.Add("val", GetType(String))
                                 dttFcmb.Columns.Add("cod", GetType(String))
+                                dttFcmb.Columns.Add("val", GetType(String))
                                 Dim _dReader As DataRow
                                 ' Only the first TABAEXT row is read. An empty table throws, and
                                 ' the catch below drops the list.
@@ -424,7 +424,7 @@ Partial Public Class FRMDWQVDA
                     End If
                 End If
 
-            Else
+            ElseIf Not dttFcmb Is Nothing Then
                 Dim _frmCmb As FRMDWFCMB = Nothing
                 Dim _param As New CLE__CLDP
                 _param.strParam = ctlTmp.Text

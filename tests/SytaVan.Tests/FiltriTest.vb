@@ -162,6 +162,9 @@ Public Class FiltriTest
                             Assert.Equal({"2024", "1 - 3"}, Finestra.Valori(frm.grFiltri, "xx_valore"))
                             Assert.Equal({"Centro", "Nord", "Sud"}, Dati(frm, "zona"))
                             Assert.Equal({"2024"}, Dati(frm, "anno"))
+                            ' F5 outside the filters: no dimension, so neither look-up nor list opens.
+                            frm.edStatistica.Focus()
+                            Finestra.Tasto(frm.edStatistica, Keys.F5)
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
     End Sub
