@@ -124,6 +124,7 @@ Partial Public Class FRMDWQVDA
                 Me.pnTabpag6.Visible = False
 
                 If Not Salva() Then
+                    Me.pnTabpag6.Visible = True
                     Exit Sub
                 End If
 
@@ -477,7 +478,7 @@ Partial Public Class FRMDWQVDA
             End If
 
             ' False means the file is overwritten, not appended.
-            Dim ostr As New StreamWriter(oApp.AscDir() & "\" & "BNDWQVDA.BUB", False)
+            Using ostr As New StreamWriter(oApp.AscDir() & "\" & "BNDWQVDA.BUB", False)
 
             ' The file holds three key=value lines, for example "Statistica=12", "Export=PIVOT"
             ' and "Dir=C:\Report". Apri sets lCoddwim to 0 for a new statistic, so scheduling one
@@ -489,6 +490,7 @@ Partial Public Class FRMDWQVDA
 
             ostr.Flush()
             ostr.Close()
+            End Using
 
             oApp.MsgBoxInfo(oApp.Tr(Me, 128744371685129000, _
             "Creato file |" & oApp.AscDir() & "\" & "BNDWQVDA.BUB| correttamente"))
