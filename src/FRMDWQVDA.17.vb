@@ -316,7 +316,7 @@ Partial Public Class FRMDWQVDA
 #Region "Export in PDF"
 
   Public Overridable Function ExportPdf() As Boolean
-    Dim stmFile As IO.StreamReader
+    Dim stmFile As IO.StreamReader = Nothing
     Dim strFile As String = ""
     Dim strText As String
 
@@ -368,6 +368,8 @@ Partial Public Class FRMDWQVDA
       Return True
     Catch ex As Exception
       Dim strMsgErr As String = CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
+    Finally
+      If Not stmFile Is Nothing Then stmFile.Dispose()
     End Try
 
   End Function
