@@ -213,7 +213,7 @@ Partial Public Class FRMDWQVDA
                 ' Inset keeps the 2-pixel border inside the rectangle, so it is not cut off at the
                 ' panel edge.
                 aPen.Alignment = PenAlignment.Inset
-                e.Graphics.DrawRectangle(aPen, e.ClipRectangle)
+                e.Graphics.DrawRectangle(aPen, pnCruscottiSxUp.ClientRectangle)
                 aPen.Dispose()
             End If
         Catch ex As Exception
@@ -225,7 +225,7 @@ Partial Public Class FRMDWQVDA
             If oCleQvda.bceCrusDxUp Then
                 Dim aPen As Pen = New Pen(Color.Green, 2)
                 aPen.Alignment = PenAlignment.Inset
-                e.Graphics.DrawRectangle(aPen, e.ClipRectangle)
+                e.Graphics.DrawRectangle(aPen, pnCruscottiDxUp.ClientRectangle)
                 aPen.Dispose()
             End If
         Catch ex As Exception
@@ -237,7 +237,7 @@ Partial Public Class FRMDWQVDA
             If oCleQvda.bceCrusSxDw Then
                 Dim aPen As Pen = New Pen(Color.Green, 2)
                 aPen.Alignment = PenAlignment.Inset
-                e.Graphics.DrawRectangle(aPen, e.ClipRectangle)
+                e.Graphics.DrawRectangle(aPen, pnCruscottiSxDw.ClientRectangle)
                 aPen.Dispose()
             End If
         Catch ex As Exception
@@ -249,7 +249,7 @@ Partial Public Class FRMDWQVDA
             If oCleQvda.bceCrusDxDw Then
                 Dim aPen As Pen = New Pen(Color.Green, 2)
                 aPen.Alignment = PenAlignment.Inset
-                e.Graphics.DrawRectangle(aPen, e.ClipRectangle)
+                e.Graphics.DrawRectangle(aPen, pnCruscottiDxDw.ClientRectangle)
                 aPen.Dispose()
             End If
         Catch ex As Exception
