@@ -53,6 +53,7 @@ Partial Public Class FRMDWQVDA
 
 
             For Indice As Integer = 0 To Appoggio.Length - 1
+                If Appoggio(Indice).Length < 10 Then Continue For
                 ' The first 10 characters are the command and the rest is its argument. For
                 ' example, "FIAREACHA:ZONA" gives the key "FIAREACHA:" and the alias "ZONA".
                 Select Case Appoggio(Indice).Substring(0, 10)
