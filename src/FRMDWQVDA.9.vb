@@ -398,10 +398,8 @@ Partial Public Class FRMDWQVDA
 
       Select Case RetVal
         Case DialogResult.Yes
-          If Not sender Is Nothing Then
-            SetStato(0)
-            AfterRipristina()
-          End If
+          SetStato(0)
+          AfterRipristina()
 
         Case DialogResult.No
           Exit Sub
