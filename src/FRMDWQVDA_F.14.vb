@@ -163,7 +163,7 @@ Partial Public Class FRMDWQVDA_F
                                         ' The code is the text before " - ", so "00123 - ABC"
                                         ' gives "00123". If there is no " - ", InStr returns 0 and
                                         ' the code becomes empty.
-                                        nIndexTrattino = InStr(1, Trim(strValueColonna), " - ")
+                                        nIndexTrattino = InStr(1, strValueColonna, " - ")
                                         strValueColonnaSort = Trim(Left(strValueColonna, nIndexTrattino))
                                         strWhereFat = strWhereFat & oCleQvda.SFilter(NTSCStr(.Item("tb_fieldname")), Trim(strValueColonnaSort), NTSCStr(oCleQvda.strTipo))
                                     Else
