@@ -152,7 +152,7 @@ Partial Public Class FRMDWQVDA_F
         Dim strParam() As String = Nothing
         Dim dsTabdwim As DataSet = Nothing
         Try
-            Dim srParam As New System.IO.StreamReader(oApp.AvvioProgrammaParametri)
+            Using srParam As New System.IO.StreamReader(oApp.AvvioProgrammaParametri)
             While Not srParam.EndOfStream
                 ' Each line is split on every "=", but only the first two parts are read. A value
                 ' that itself contains "=" is cut at its first "=". A line with no "=" has no part
@@ -171,6 +171,7 @@ Partial Public Class FRMDWQVDA_F
                         strDir = strParam(1)
                 End Select
             End While
+            End Using
 
             oCleQvda.lCoddwim = nStatistica
             oCleQvda.GetTabdwim(NTSCStr(oCleQvda.lCoddwim), dsTabdwim)
