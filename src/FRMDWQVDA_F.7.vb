@@ -401,10 +401,9 @@ Partial Public Class FRMDWQVDA_F
                 Case DialogResult.No
                     Exit Sub
                 Case DialogResult.Yes
-                    If Not sender Is Nothing Then
-                        Call SetStato(0)
-                        Call AfterRipristina()
-                    End If
+                    Call oCleQvda.Ripristina(dcQvda.Position, dcQvda.Filter)
+                    Call SetStato(0)
+                    Call AfterRipristina()
             End Select
         Catch ex As Exception
             Dim lMessage As String
