@@ -277,7 +277,7 @@ Partial Public Class FRMDWQVDA_F
             End If
 
             ' Append is False, so the file is rewritten from scratch rather than extended.
-            Dim oFile As New System.IO.StreamWriter(oApp.AscDir & "\BNDWQVDA.BUB", False)
+            Using oFile As New System.IO.StreamWriter(oApp.AscDir & "\BNDWQVDA.BUB", False)
 
             ' The file holds three key=value lines, for example "Statistica=12", "Export=PIVOT"
             ' and "Dir=C:\Report". Export is PIVOT or GRAFICO, depending on the earlier question.
@@ -287,6 +287,7 @@ Partial Public Class FRMDWQVDA_F
 
             oFile.Flush()
             oFile.Close()
+            End Using
             oApp.MsgBoxInfo(oApp.Tr(Me, 128744371685129000, "Creato file |" & oApp.AscDir & "\BNDWQVDA.BUB| correttamente"))
 
 
