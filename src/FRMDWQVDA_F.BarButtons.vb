@@ -103,8 +103,8 @@ Partial Public Class FRMDWQVDA_F
                         ' form is shown in the grid.
                         If oCleQvda.GetTabaext(ordsTbex) Then
                             dttFcmb = New DataTable()
-                            dttFcmb.Columns.Add("val", GetType(System.String))
                             dttFcmb.Columns.Add("cod", GetType(System.String))
+                            dttFcmb.Columns.Add("val", GetType(System.String))
 
                             ' Only the first TABAEXT row is read.
                             dtr = ordsTbex.Tables("TABAEXT").Rows(0)
@@ -597,11 +597,9 @@ Partial Public Class FRMDWQVDA_F
                     End If
                 End If
 
-            Else
+            ElseIf Not dttFcmb Is Nothing Then
                 ' parche per consentire l'immissione di valori non presenti in fissa codice valore
                 Dim frmCmb As FRMDWFCMB = Nothing
-                ' The text-control path always opens FRMDWFCMB, even when dttFcmb is Nothing. The
-                ' only exceptions are the Exit Sub cases above.
                 Dim cldp As New CLE__CLDP()
 
                 cldp.strParam = oClassTextControl.Text
