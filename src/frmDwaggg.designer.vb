@@ -80,7 +80,7 @@ Partial Class FRMDWAGGG
         '
         'edNumord
         '
-        Me.edNumord.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edNumord.Cursor = System.Windows.Forms.Cursors.IBeam
         Me.edNumord.Location = New System.Drawing.Point(87, 78)
         Me.edNumord.Name = "edNumord"
         Me.edNumord.NTSDbField = ""
@@ -112,7 +112,7 @@ Partial Class FRMDWAGGG
         '
         'opStatistica0
         '
-        Me.opStatistica0.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.opStatistica0.Cursor = System.Windows.Forms.Cursors.Default
         Me.opStatistica0.EditValue = True
         Me.opStatistica0.Location = New System.Drawing.Point(5, 27)
         Me.opStatistica0.Name = "opStatistica0"
