@@ -84,8 +84,7 @@ Partial Public Class FRMDWQVDA_F
 
             For nIndice = 0 To vstArgomento.Length - 1
 
-                ' A segment shorter than ten characters makes Substring throw; the Catch logs it
-                ' and the remaining segments are skipped.
+                If vstArgomento(nIndice).Length < 10 Then Continue For
                 Dim strEvento As String = vstArgomento(nIndice).Substring(0, 10)
                 Select Case strEvento
 
