@@ -273,7 +273,7 @@ Partial Public Class FRMDWQVDA
                                     ' The code is the text before the first " - ". "AB - Desc"
                                     ' gives pos 3, which yields "AB". When there is no " - ", pos
                                     ' is 0 and the filter value is empty.
-                                    pos = InStr(1, Trim(strCampione), " - ")
+                                    pos = InStr(1, strCampione, " - ")
                                     strValueForLike = Trim(Strings.Left(strCampione, pos))
 
                                     condizione1 &= oCleQvda.SFilter(NTSCStr(.Item("tb_fieldname")), Trim(strValueForLike), NTSCStr(oCleQvda.strTipo))
