@@ -421,7 +421,7 @@ Partial Public Class FRMDWQVDA_F
         ' Inset alignment keeps the 2-pixel border inside the rectangle, so it is not clipped at
         ' the right and bottom edges.
         myPen.Alignment = Drawing2D.PenAlignment.Inset
-        e.Graphics.DrawRectangle(myPen, e.ClipRectangle)
+        e.Graphics.DrawRectangle(myPen, CType(sender, Control).ClientRectangle)
         ' The pen is disposed here because a GDI handle is created on every repaint.
         myPen.Dispose()
       End If
@@ -435,7 +435,7 @@ Partial Public Class FRMDWQVDA_F
       If oCleQvda.bceCrusDxUp Then
         Dim myPen As New Pen(Color.Green, 2)
         myPen.Alignment = Drawing2D.PenAlignment.Inset
-        e.Graphics.DrawRectangle(myPen, e.ClipRectangle)
+        e.Graphics.DrawRectangle(myPen, CType(sender, Control).ClientRectangle)
         myPen.Dispose()
       End If
 
@@ -448,7 +448,7 @@ Partial Public Class FRMDWQVDA_F
       If oCleQvda.bceCrusSxDw Then
         Dim myPen As New Pen(Color.Green, 2)
         myPen.Alignment = Drawing2D.PenAlignment.Inset
-        e.Graphics.DrawRectangle(myPen, e.ClipRectangle)
+        e.Graphics.DrawRectangle(myPen, CType(sender, Control).ClientRectangle)
         myPen.Dispose()
       End If
 
@@ -461,7 +461,7 @@ Partial Public Class FRMDWQVDA_F
       If oCleQvda.bceCrusDxDw Then
         Dim myPen As New Pen(Color.Green, 2)
         myPen.Alignment = Drawing2D.PenAlignment.Inset
-        e.Graphics.DrawRectangle(myPen, e.ClipRectangle)
+        e.Graphics.DrawRectangle(myPen, CType(sender, Control).ClientRectangle)
         myPen.Dispose()
       End If
 
