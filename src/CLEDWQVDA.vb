@@ -1,9 +1,10 @@
 ' CLEDWQVDA: entity of the data-warehouse analysis (BNDWQVDA/BEDWQVDA). It holds the statistic being worked on
 ' in shared DataSets that the windows bind to (ds*Shared: every Get*/Carica*(ByRef ds) hands back the entity's own
 ' instance), reports to the windows through RemoteEvent, and reads and writes the database through CLDDWQVDA.
-' Files: CLEDWQVDA.vb (state, life cycle of the statistic), CLEDWQVDA.2.vb (facts and dimensions), .3.vb filters,
-' .4.vb calculated columns, .5.vb pivot layout, .6.vb dashboards and chart, .7.vb query, columns and detail,
-' .8.vb selection lists, .9.vb hidden facts/dimensions and usage limits.
+' Files: CLEDWQVDA.vb (state, life cycle of the statistic), CLEDWQVDA.Dimensioni.vb (facts and dimensions), .Filtri.vb
+' filters, .ColonneCalcolate.vb calculated columns, .Layout.vb pivot layout, .CruscottiEStorico.vb dashboards and chart,
+' .QueryEDettaglio.vb query, columns and detail, .ListeSelezione.vb selection lists, .VisteELimitazioni.vb hidden
+' facts/dimensions and usage limits.
 
 ''' <summary>Edit mode of the filter dialog (FRMDWINFI): an existing filter or a new one.</summary>
 Public Enum enInfiEditMode

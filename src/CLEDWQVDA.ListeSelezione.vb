@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 8: selection lists.
+' CLEDWQVDA: selection lists.
 ' "Esporta lista selezionata" writes the customers/suppliers (LISTSEL) or the articles (LISTSAR) of the current result
 ' into a selection list of the ERP (TABLSEL: type, code 1..9999, description), replacing the list of the same code.
 ' The codes are those of the scenario's account (the customer/supplier dimension described from ANAGRA) or article

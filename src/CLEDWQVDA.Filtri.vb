@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 3: filters (DWFILT) and the look-ups they use.
+' CLEDWQVDA: filters (DWFILT) and the look-ups they use.
 
 Partial Public Class CLEDWQVDA
 

@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 9: the views of facts and dimensions (DWSELVIS, hide/unhide) and the usage limits (DWESCL).
+' CLEDWQVDA: the views of facts and dimensions (DWSELVIS, hide/unhide) and the usage limits (DWESCL).
 
 Partial Public Class CLEDWQVDA
 

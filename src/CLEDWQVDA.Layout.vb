@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 5: pivot layout (DWLAYOUTE). The layout is a property bag of the statistic: one row per object
+' CLEDWQVDA: pivot layout (DWLAYOUTE). The layout is a property bag of the statistic: one row per object
 ' (dl_tipoogg "DimFact" a pivot field, "Pivot" the whole pivot, "Cruscotti" a dashboard; dl_nomeogg its name),
 ' property (dl_nomeprop) and value (dl_valprop); a property may repeat (one "Filter" row per value). The window
 ' rebuilds the rows when it leaves the pivot (SalvaLayoute) and reads them back when it builds it (CaricaLayoute);

@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 2: the facts and dimensions of the scenario (TABDIME, dsTabdimeShared, with the statistic's choices
+' CLEDWQVDA: the facts and dimensions of the scenario (TABDIME, dsTabdimeShared, with the statistic's choices
 ' in xx_selez, xx_valcombo, xx_order, xx_nascondi) and the five views the window edits (dsDatiShared, dsPerShared,
 ' dsCliForShared, dsProShared, dsDocuShared: the same rows split by tb_gruppo, columns renamed by prefix).
 ' The views are copied back into TABDIME by SincronizzaTabdime.

@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 6: dashboards (DWCRUS), chart and history (DWIMSTO).
+' CLEDWQVDA: dashboards (DWCRUS), chart and history (DWIMSTO).
 
 Partial Public Class CLEDWQVDA
 

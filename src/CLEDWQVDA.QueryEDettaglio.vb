@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 7: the fact query (DWAREHE), its columns and the detail with its look-ups.
+' CLEDWQVDA: the fact query (DWAREHE), its columns and the detail with its look-ups.
 ' The query groups the rows of the scenario's FROM (TABSCEN.tb_sqlfrom) by the chosen dimensions and sums the facts;
 ' its values travel as parameters @p0, @p1 ...: those of the WHERE first (listParWhere, kept for the detail), then
 ' those of the SELECT. The detail (strSQLV) takes the same WHERE, then the conditions of the clicked cell (SFilter,

@@ -1,4 +1,4 @@
-' CLEDWQVDA, part 4: calculated columns (DWCAMCAL). FRMDWCALC adds or edits one (AggioCalc) and accepts it
+' CLEDWQVDA: calculated columns (DWCAMCAL). FRMDWCALC adds or edits one (AggioCalc) and accepts it
 ' (CalcSalva); the columns are part of the statistic in memory and reach the database with it (AggiornaDoc).
 ' In the pivot a calculated column is a field named cc_alias computed by the expression of FormulaColonnaCalc.
 
