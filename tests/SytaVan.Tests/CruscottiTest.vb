@@ -1,5 +1,5 @@
 ''' <summary>
-''' Dashboards and history (issue 9), from the window on statistic 1001 of the seed: the parts behind the DWE licence
+''' Dashboards and history, from the window on statistic 1001 of the seed: the parts behind the DWE licence
 ''' refuse (the host grants no module: tab 6, history, and with them the gauges and their font), the gauges' setup
 ''' (FRMDWCRUS, on a pivot value) works and its rows are kept with the statistic.
 ''' </summary>
@@ -50,7 +50,7 @@ Public Class CruscottiTest
 #End Region
 
     <Fact>
-    Public Sub Job1_CruscottiEStoricoRifiutatiSenzaLicenzaDWE()
+    Public Sub CruscottiEStoricoRifiutatiSenzaLicenzaDWE()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri()
                             ' "Carica dati da storico" in FRMDWOPEN: refused, nothing is opened
@@ -79,7 +79,7 @@ Public Class CruscottiTest
     End Sub
 
     <Fact>
-    Public Sub Job2_ImpostazioneCruscottiRestaConLaStatistica()
+    Public Sub ImpostazioneCruscottiRestaConLaStatistica()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             ImpostaCruscotti(frm, "Fatturato", Sub(f)

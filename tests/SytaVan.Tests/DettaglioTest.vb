@@ -1,4 +1,4 @@
-''' <summary>Issue 7: the detail (FRMDWDETT) of a cell of the pivot, by double click or "Visualizza dettagli".
+''' <summary>The detail (FRMDWDETT) of a cell of the pivot, by double click or "Visualizza dettagli".
 ''' Statistic 1001 with its zone shown as "code - description" (a dimension shown by description only has no detail).</summary>
 Public Class DettaglioTest
 
@@ -33,7 +33,7 @@ Public Class DettaglioTest
     End Function
 
     <Fact>
-    Public Sub Job1_IlDoppioClicSuUnaCellaMostraLeRigheCheLaFormano()
+    Public Sub IlDoppioClicSuUnaCellaMostraLeRigheCheLaFormano()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             Dim cella As DataGridViewCell = Finestra.FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")
@@ -50,7 +50,7 @@ Public Class DettaglioTest
     End Sub
 
     <Fact>
-    Public Sub Job2_VisualizzaDettagliSullaCellaConIlFuocoESoloNelPivot()
+    Public Sub VisualizzaDettagliSullaCellaConIlFuocoESoloNelPivot()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             Dim cella As DataGridViewCell = Finestra.FuocoSu(frm, "Margine", "1 - Nord", "10 - Minuteria Totale")
@@ -68,7 +68,7 @@ Public Class DettaglioTest
     End Sub
 
     <Fact>
-    Public Sub Job3_DocumentiENavigazionePassanoLaChiaveDelDocumentoAlGestionale()
+    Public Sub DocumentiENavigazionePassanoLaChiaveDelDocumentoAlGestionale()
         Finestra.Esegui(Sub()
                             ' statistic 1 (orders, scenario 1) with its month shown by code
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(1, 1)
@@ -104,7 +104,7 @@ Public Class DettaglioTest
     End Sub
 
     <Fact>
-    Public Sub Job4_UnaCellaSenzaRigheDaIlMessaggioEIlDettaglioSiChiude()
+    Public Sub UnaCellaSenzaRigheDaIlMessaggioEIlDettaglioSiChiude()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             Finestra.FuocoSu(frm, "Fatturato", "1 - Nord", "10 - Minuteria", "2023")

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The filters of a statistic (issue 5), each job started from the window: Nuovo filtro, Apri filtro, Elimina filtro and
+''' The filters of a statistic, each job started from the window: Nuovo filtro, Apri filtro, Elimina filtro and
 ''' Filtro selezionato, values edited in tab 2's grid, the look-up of a value (F5) and the dialog's refusals; then the
 ''' rules they rest on (operators, dates, several filters on one field). Each checks what tab 3 shows.
 ''' Statistic 1001 (scenario 9: zona, gruppo merceologico, anno) ships with one filter, Anno >= 2023, editable in the

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The chart (issue 8), tab "7 - Grafico", from the window on statistic 1001 of the seed (facts fatturato and margine by
+''' The chart, tab "7 - Grafico", from the window on statistic 1001 of the seed (facts fatturato and margine by
 ''' zona, gruppo merceologico and anno): the series are the pivot's data fields over its rows; type and options change it;
 ''' Copia negli appunti; no data.
 ''' </summary>
@@ -44,7 +44,7 @@ Public Class GraficoTest
 #End Region
 
     <Fact>
-    Public Sub Job1_IlGraficoMostraIValoriDellaPivot()
+    Public Sub IlGraficoMostraIValoriDellaPivot()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = ApriGrafico()
                             Assert.EndsWith("#GRAFICO CARICATO#", frm.lbChar.Text)
@@ -68,7 +68,7 @@ Public Class GraficoTest
     End Sub
 
     <Fact>
-    Public Sub Job2_TipoEOpzioniCambianoIlGrafico()
+    Public Sub TipoEOpzioniCambianoIlGrafico()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = ApriGrafico()
                             Dim immagini As New List(Of String) From {Immagine(frm.ceChar)}
@@ -120,7 +120,7 @@ Public Class GraficoTest
     End Sub
 
     <Fact>
-    Public Sub Job3_CopiaNegliAppuntiCopiaIlGrafico()
+    Public Sub CopiaNegliAppuntiCopiaIlGrafico()
         ' Mono's clipboard keeps the image's format, but under Xvfb it does not give the image back (GetImage is Nothing):
         ' only that an image was put there can be checked.
         Finestra.Esegui(Sub()
@@ -133,7 +133,7 @@ Public Class GraficoTest
     End Sub
 
     <Fact>
-    Public Sub Job4_SenzaDatiIlMessaggioAlPostoDelGrafico()
+    Public Sub SenzaDatiIlMessaggioAlPostoDelGrafico()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             ' the statistic's filter Anno >= 2023 becomes Anno >= 2030: no document

@@ -4,7 +4,7 @@ Imports PdfSharp.Pdf.Content
 Imports PdfSharp.Pdf.Content.Objects
 Imports PdfSharp.Pdf.IO
 
-''' <summary>Issue 10: print and export of grid, pivot and chart, selection lists, the scheduled PDF run and the call
+''' <summary>Print and export of grid, pivot and chart, selection lists, the scheduled PDF run and the call
 ''' parameters. Statistic 1001 of the seed (Fatturato per zona e gruppo). This machine has no printer: a print goes to
 ''' a PDF file in AscDir, whose name the host's message gives.</summary>
 Public Class OutputTest
@@ -73,7 +73,7 @@ Public Class OutputTest
 #End Region
 
     <Fact>
-    Public Sub Job1_StampaDiGrigliaPivotEGraficoConIntestazioni()
+    Public Sub StampaDiGrigliaPivotEGraficoConIntestazioni()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
@@ -127,7 +127,7 @@ Public Class OutputTest
     End Sub
 
     <Fact>
-    Public Sub Job2_IFileEsportatiHannoIValoriDelloSchermo()
+    Public Sub IFileEsportatiHannoIValoriDelloSchermo()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             Dim strDir As String = Cartella()
@@ -180,7 +180,7 @@ Public Class OutputTest
     End Sub
 
     <Fact>
-    Public Sub Job3_ListaSelezionataScriveICodiciDelRisultato()
+    Public Sub ListaSelezionataScriveICodiciDelRisultato()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             ' The code proposed (0) and one beyond 9999 are refused, nothing written.
@@ -210,7 +210,7 @@ Public Class OutputTest
     End Sub
 
     <Fact>
-    Public Sub Job4_SchedulaEPartenzaSchedulataScrivonoIlPdfEChiudono()
+    Public Sub SchedulaEPartenzaSchedulataScrivonoIlPdfEChiudono()
         Finestra.Esegui(Sub()
                             Dim strDir As String = Cartella()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
@@ -236,7 +236,7 @@ Public Class OutputTest
     End Sub
 
     <Fact>
-    Public Sub Job5_IParametriAprononoLaStatisticaORestituisconoIlValore()
+    Public Sub IParametriAprononoLaStatisticaORestituisconoIlValore()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.Apri("/param", "APRI;1001")
                             Assert.True(frm.Visible)

@@ -1,4 +1,4 @@
-''' <summary>Issue 6: tab "4 - Dati Pivot", its options and saved layout, and the calculated columns (tab "5").
+''' <summary>Tab "4 - Dati Pivot", its options and saved layout, and the calculated columns (tab "5").
 ''' Statistic 1001 of the seed: facts fatturato and margine, dimensions zona, gruppo_merc and anno.</summary>
 Public Class PivotTest
 
@@ -53,7 +53,7 @@ Public Class PivotTest
     End Function
 
     <Fact>
-    Public Sub Job1_IlPivotMostraLeDimensioniInRigaEIFactSommatiConITotali()
+    Public Sub IlPivotMostraLeDimensioniInRigaEIFactSommatiConITotali()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             Assert.Equal(New Integer() {0, 0, 0, 1, 1}, {Area(frm, "zona"), Area(frm, "gruppo_merc"), Area(frm, "anno"), Area(frm, "fatturato"), Area(frm, "margine")})
@@ -66,7 +66,7 @@ Public Class PivotTest
     End Sub
 
     <Fact>
-    Public Sub Job2_LeVociOrdinaTotaliColoriCambianoIlPivot()
+    Public Sub LeVociOrdinaTotaliColoriCambianoIlPivot()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             Dim nRighe As Integer = Finestra.Celle(frm.cePivt).Count
@@ -100,7 +100,7 @@ Public Class PivotTest
     End Sub
 
     <Fact>
-    Public Sub Job3_IlLayoutSalvatoTornaAllaRiapertura()
+    Public Sub IlLayoutSalvatoTornaAllaRiapertura()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Pivot1001()
                             frm.cePivt.NTSSetAreaPosition("anno", "2", 0)
@@ -119,7 +119,7 @@ Public Class PivotTest
     End Sub
 
     <Fact>
-    Public Sub Job4_UnaNuovaColonnaCalcolataCompareNelPivot()
+    Public Sub UnaNuovaColonnaCalcolataCompareNelPivot()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             Finestra.NuovaColonna(frm, "perc_margine", "margine", "/", "fatturato", "S")

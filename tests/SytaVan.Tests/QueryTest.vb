@@ -1,4 +1,4 @@
-''' <summary>Issue 4: the query of the statistic, shown in tab "3 - Dati Griglia" and by "Visualizza SQL", and its rules
+''' <summary>The query of the statistic, shown in tab "3 - Dati Griglia" and by "Visualizza SQL", and its rules
 ''' (display modes, "***", filters, extra condition, options). Seed statistic 1001 (scenario 9): facts fatturato and
 ''' margine, dimensions zona (description), gruppo_merc (code - description) and anno (code), filter anno >= 2023.</summary>
 Public Class QueryTest
@@ -19,7 +19,7 @@ Public Class QueryTest
     Private Const VENDITE As String = "FROM dwmovi JOIN anagra ON an_conto = dw_conto JOIN artico ON ar_codart = dw_codart WHERE dw_tipork IN ('A', 'B') "
 
     <Fact>
-    Public Sub Job1_LaGrigliaHaUnaRigaPerGruppoConLeSommeERifaLaQueryDopoIlTab1()
+    Public Sub LaGrigliaHaUnaRigaPerGruppoConLeSommeERifaLaQueryDopoIlTab1()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2
@@ -40,7 +40,7 @@ Public Class QueryTest
     End Sub
 
     <Fact>
-    Public Sub Job2_NessunDatoEStatisticaSenzaFact()
+    Public Sub NessunDatoEStatisticaSenzaFact()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             ' the extra condition of "Altre impostazioni" goes in the WHERE
@@ -62,7 +62,7 @@ Public Class QueryTest
     End Sub
 
     <Fact>
-    Public Sub Job3_VisualizzaSqlMostraLaQueryDellaGriglia()
+    Public Sub VisualizzaSqlMostraLaQueryDellaGriglia()
         Finestra.Esegui(Sub()
                             Dim frm As FRMDWQVDA = Finestra.ApriStatistica(9, 1001)
                             frm.tsQvda.SelectedTabPageIndex = 2

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The life cycle of a statistic (issue 3), each job started from the window: Nuovo, choice of facts and dimensions,
+''' The life cycle of a statistic, each job started from the window: Nuovo, choice of facts and dimensions,
 ''' Salva, Apri, Cancella, Ripristina, and the refusals of Salva.
 ''' </summary>
 Public Class StatisticaTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 11: extended view, usage limits (FRMDWESCL), hide/unhide of facts and dimensions, captions, closing.
+''' Extended view, usage limits (FRMDWESCL), hide/unhide of facts and dimensions, captions, closing.
 ''' The tests that close the window or change a setting run in a settings folder of their own (host.ini copied
 ''' from the current one), so that what the window stores does not reach other tests.
 ''' </summary>
