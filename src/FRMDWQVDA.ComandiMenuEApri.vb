@@ -634,7 +634,7 @@ Partial Public Class FRMDWQVDA
                         Exit Function
                     End If
                 Else
-                    oCleQvda.nTipoScenario = 1
+                    oCleQvda.nTipoScenario = CLEDWQVDA.TIPO_SCENARIO.DWI
                 End If
 
                 ' A code of 0 marks a statistic that has no stored code yet.

@@ -281,7 +281,7 @@ Partial Public Class FRMDWQVDA_F
             If oCleQvda.bNew = False Then
                 CaricaUpdateDimensioni()
             End If
-            If oCleQvda.nTipoScenario = 1 Then
+            If oCleQvda.nTipoScenario = CLEDWQVDA.TIPO_SCENARIO.DWI Then
                 oCleQvda.AggiornaTabdimeAnaExt()
             End If
             If oCleQvda.bNew = False Then

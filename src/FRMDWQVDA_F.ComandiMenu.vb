@@ -383,7 +383,7 @@ Partial Public Class FRMDWQVDA_F
                         Return False
                     End If
                 Else
-                    oCleQvda.nTipoScenario = 1
+                    oCleQvda.nTipoScenario = CLEDWQVDA.TIPO_SCENARIO.DWI
                 End If
                 ' The code is reset to 0 before Nuovo, so the new statistic starts without the
                 ' code of the previously loaded one.

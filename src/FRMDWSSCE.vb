@@ -119,7 +119,7 @@ Partial Public Class FRMDWSSCE
                 Exit Sub
             End If
 
-            oCleQvda.nTipoScenario = 1
+            oCleQvda.nTipoScenario = CLEDWQVDA.TIPO_SCENARIO.DWI
             ' Only the part before the first space becomes the scenario number. For example, a
             ' value of "3" gives 3.
             oCleQvda.nTipoScenario = NTSCInt(Me.cbScenario.SelectedValue.Split(" "c)(0))
