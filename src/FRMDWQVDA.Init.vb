@@ -82,7 +82,6 @@ Partial Public Class FRMDWQVDA
                             e.RetValue = "N"
                         End If
                     Case "EVENTPERS:"
-                        Dim Prova As Integer = 0
                 End Select
             Next Indice
 
