@@ -130,7 +130,8 @@ Partial Public Class FRMDWALIM
             bAlimAnnullato = True
 
             ' Only an exact "S" loads as checked. Empty or any other value shows unchecked and is
-            ' saved back as "N" on Ok.
+            ' saved back as "N" on Ok. The CheckedChanged handler compares against the baseline
+            ' bSolofselPrec, so it is the stored value before the box is filled.
             bSolofselPrec = (oCleQvda.strAlimSolofsel = "S")
             ckSolofsel.Checked = IIf(oCleQvda.strAlimSolofsel = "S", True, False)
             ckMultid.Checked = IIf(oCleQvda.strAlimMultid = "S", True, False)
@@ -145,9 +146,6 @@ Partial Public Class FRMDWALIM
                     ckSolofsel.Enabled = False
             End Select
 
-            ' Taken after the controls are filled from the entity, so the baseline is the stored
-            ' value. The CheckedChanged handler compares against it.
-            bSolofselPrec = ckSolofsel.Checked
             oCleQvda.CheckCalc()
             'Disabilitazione controlli per entity storicizzata
 
