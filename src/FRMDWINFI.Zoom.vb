@@ -69,7 +69,7 @@ Partial Public Class FRMDWINFI
                 Try
                     ' tb_valtipo holds one "code;description" pair per CRLF-separated line. For
                     ' example, "1;Aperto" CRLF "2;Chiuso" gives rows (1, Aperto) and (2, Chiuso).
-                    ' A line without ";" throws, and a "§" in the text also splits a line.
+                    ' A line without ";" is skipped, and a "§" in the text also splits a line.
                     If NTSCStr(dscDimen.Tables("TABDIME").Rows(0)("tb_valtipo")).Trim <> "" Then
 
                         dttFcmb = New DataTable()
@@ -78,6 +78,7 @@ Partial Public Class FRMDWINFI
                         dttFcmb.Columns.Add("val", GetType(String))
 
                         For Each str1 In NTSCStr(dscDimen.Tables("TABDIME").Rows(0)("tb_valtipo")).Replace(Chr(13) + Chr(10), "§").Split("§"c)
+                            If str1.IndexOf(";") < 0 Then Continue For
                             dttFcmb.Rows.Add(str1.Substring(0, str1.IndexOf(";")), str1.Substring(str1.IndexOf(";") + 1))
                         Next
 

@@ -70,11 +70,11 @@ Partial Public Class FRMDWQVDA
                             Dim _riga As String
                             _riga = objRows(ii)
 
-                            ' Each piece must hold a ';'. The code is the text before the first
-                            ' ';' and the description is everything after it, so "01;North" gives
-                            ' cod "01" and val "North". A piece without ';', such as an empty one
-                            ' left by a trailing line break, makes Substring throw, and the catch
-                            ' below then drops the whole list.
+                            ' The code is the text before the first ';' and the description is
+                            ' everything after it, so "01;North" gives cod "01" and val "North". A
+                            ' piece without ';', such as an empty one left by a trailing line break,
+                            ' is skipped.
+                            If _riga.IndexOf(";") < 0 Then Continue For
                             dttFcmb.Rows.Add(_riga.Substring(0, _riga.IndexOf(";")), _
                                              _riga.Substring(_riga.IndexOf(";") + 1))
 

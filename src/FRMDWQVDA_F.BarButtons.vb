@@ -90,9 +90,9 @@ Partial Public Class FRMDWQVDA_F
                         For nCntAnaed = 0 To amcVetSpl.Length - 1
                             Dim strT As String = amcVetSpl(nCntAnaed)
                             ' The split is at the first ";", so a description may itself contain
-                            ' ";". Every line, including an empty last line after a trailing CRLF,
-                            ' must contain ";". Otherwise Substring gets length -1 and throws, and
-                            ' the inner Catch discards the whole list.
+                            ' ";". A line without ";", such as an empty last line after a trailing
+                            ' CRLF, is skipped.
+                            If strT.IndexOf(";") < 0 Then Continue For
                             dttFcmb.Rows.Add(New Object() {strT.Substring(0, strT.IndexOf(";")), strT.Substring(strT.IndexOf(";") + 1)})
                         Next
                         dttFcmb.AcceptChanges()

@@ -203,6 +203,26 @@ Public Class FiltriTest
                             Assert.Equal({"Anno|N|N| >= |2023||N", "Classe cliente|N|N| = |B||S"}, Filtri(frm))
                             Assert.Equal({"A;Classe A", "B;Classe B", "C;Classe C"}, voci)
                             Assert.Equal({"Estero", "Nord"}, Dati(frm, "zona"))
+                            ' A list of tb_valtipo stored with a trailing line break keeps its entries, in the dialog and in tab 2.
+                            Finestra.Sql("UPDATE tabdime SET tb_valtipo = tb_valtipo || @p0 WHERE tb_coddimd = 21", vbCrLf)
+                            frm = Finestra.Riapri("/param", "APRI;1001")
+                            Dim tipi As New List(Of String)
+                            Dim Scegli = Sub(n As Integer) Finestra.AlDialogo(Of FRMDWFCMB)(Sub(l)
+                                                                                               tipi.AddRange(l.dttFcmb.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cod")) & ";" & CStr(r("val"))))
+                                                                                               l.dcFcmb.Position = n
+                                                                                               l.cmdSeleziona.PerformClick()
+                                                                                           End Sub)
+                            NuovoFiltro(frm, frm.grCliFor, frm.cli_desdimd, "cli_desdimd", "Tipo conto",
+                                        Sub(f)
+                                            Scegli(0)
+                                            F5(f, Sub() f.cmdOk.PerformClick())
+                                        End Sub, False)
+                            frm.tsQvda.SelectedTabPageIndex = 1
+                            Clicca(frm.grFiltri, "fi_alias", "Tipo conto", frm.fi_val1)
+                            Scegli(1)
+                            frm.tlbZoom.PerformClick()
+                            Assert.Equal({"C;Cliente", "F;Fornitore", "C;Cliente", "F;Fornitore"}, tipi)
+                            Assert.Equal({"Anno|N|N| >= |2023||N", "Tipo conto|N|N| = |F||S"}, Filtri(frm))
                             Assert.Empty(Finestra.Messaggi)
                         End Sub)
     End Sub
