@@ -355,7 +355,7 @@ Partial Public Class FRMDWQVDA
             '
             ValidaLastControl()
             '
-            Select Case grvCalc.NTSSalvaRigaCorrente(dcDwfilt, oCleQvda.CalcRecordIsChanged, False)
+            Select Case grvCalc.NTSSalvaRigaCorrente(dcDwcamcal, oCleQvda.CalcRecordIsChanged, False)
                 Case DialogResult.Yes
                     If Not GctlControllaOutNotEqual() Then
                         CalcSalva = False
@@ -366,8 +366,7 @@ Partial Public Class FRMDWQVDA
                         Exit Function
                     End If
                 Case DialogResult.No
-                    ' The restore uses the Position and Filter of the shared filter source.
-                    oCleQvda.CalcRipristina(dcDwfilt.Position, dcDwfilt.Filter)
+                    oCleQvda.CalcRipristina(dcDwcamcal.Position, dcDwcamcal.Filter)
                 Case DialogResult.Cancel
                     CalcSalva = False
                     Exit Function

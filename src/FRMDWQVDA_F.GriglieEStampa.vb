@@ -118,7 +118,7 @@ Partial Public Class FRMDWQVDA_F
         Try
             ValidaLastControl()          'fa perdere il focus al control corrente, mi assicuro che i dati siano stati validati
 
-            dr = grvCalc.NTSSalvaRigaCorrente(dcDwfilt, oCleQvda.CalcRecordIsChanged, False)    'NOTA: Implicitamente valido l'ultimo controllo toccato dall'utente
+            dr = grvCalc.NTSSalvaRigaCorrente(dcDwcamcal, oCleQvda.CalcRecordIsChanged, False)    'NOTA: Implicitamente valido l'ultimo controllo toccato dall'utente
             Select Case dr
                 Case Windows.Forms.DialogResult.Yes     'Record Salvato.
 
@@ -126,7 +126,7 @@ Partial Public Class FRMDWQVDA_F
 
                     If Not oCleQvda.CalcSalva(False) Then Return Nothing
                 Case Windows.Forms.DialogResult.No      'Record Annullato, devo rileggere il record sulla base dati/persistenza.
-                    oCleQvda.CalcRipristina(dcDwfilt.Position, dcDwfilt.Filter)
+                    oCleQvda.CalcRipristina(dcDwcamcal.Position, dcDwcamcal.Filter)
                 Case Windows.Forms.DialogResult.Cancel  'Siamo su un nuovo record che non si vuole salvare, torniamo a vederlo.
                     Return Nothing
                 Case Windows.Forms.DialogResult.Abort   'Tutto OK!
