@@ -67,6 +67,15 @@ Public Class FiltriTest
                                        End Sub)
     End Sub
 
+    ''' <summary>The next fixed list (FRMDWFCMB) is answered with its entry at position n; its entries, as cod;val, go to voci.</summary>
+    Private Shared Sub AllaLista(ByVal n As Integer, ByVal voci As List(Of String))
+        Finestra.AlDialogo(Of FRMDWFCMB)(Sub(l)
+                                             voci.AddRange(l.dttFcmb.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cod")) & ";" & CStr(r("val"))))
+                                             l.dcFcmb.Position = n
+                                             l.cmdSeleziona.PerformClick()
+                                         End Sub)
+    End Sub
+
     Private Shared ReadOnly ZONE As String() = {"Centro", "Estero", "Nord", "Sud"}
 #End Region
 
@@ -193,33 +202,25 @@ Public Class FiltriTest
                             Dim voci As New List(Of String)
                             NuovoFiltro(frm, frm.grCliFor, frm.cli_desdimd, "cli_desdimd", "Classe cliente",
                                         Sub(f)
-                                            Finestra.AlDialogo(Of FRMDWFCMB)(Sub(l)
-                                                                                 voci.AddRange(l.dttFcmb.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cod")) & ";" & CStr(r("val"))))
-                                                                                 l.dcFcmb.Position = 1
-                                                                                 l.cmdSeleziona.PerformClick()
-                                                                             End Sub)
+                                            AllaLista(1, voci)
                                             F5(f, Sub() f.cmdOk.PerformClick())
                                         End Sub, False)
                             Assert.Equal({"Anno|N|N| >= |2023||N", "Classe cliente|N|N| = |B||S"}, Filtri(frm))
                             Assert.Equal({"A;Classe A", "B;Classe B", "C;Classe C"}, voci)
                             Assert.Equal({"Estero", "Nord"}, Dati(frm, "zona"))
-                            ' A list of tb_valtipo stored with a trailing line break keeps its entries, in the dialog and in tab 2.
+                            ' A list of tb_valtipo stored with a trailing line break keeps its entries, in the dialog and in tab 2
+                            ' (the window reads TABDIME when it opens, so it is opened again).
                             Finestra.Sql("UPDATE tabdime SET tb_valtipo = tb_valtipo || @p0 WHERE tb_coddimd = 21", vbCrLf)
                             frm = Finestra.Riapri("/param", "APRI;1001")
                             Dim tipi As New List(Of String)
-                            Dim Scegli = Sub(n As Integer) Finestra.AlDialogo(Of FRMDWFCMB)(Sub(l)
-                                                                                               tipi.AddRange(l.dttFcmb.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cod")) & ";" & CStr(r("val"))))
-                                                                                               l.dcFcmb.Position = n
-                                                                                               l.cmdSeleziona.PerformClick()
-                                                                                           End Sub)
                             NuovoFiltro(frm, frm.grCliFor, frm.cli_desdimd, "cli_desdimd", "Tipo conto",
                                         Sub(f)
-                                            Scegli(0)
+                                            AllaLista(0, tipi)
                                             F5(f, Sub() f.cmdOk.PerformClick())
                                         End Sub, False)
                             frm.tsQvda.SelectedTabPageIndex = 1
                             Clicca(frm.grFiltri, "fi_alias", "Tipo conto", frm.fi_val1)
-                            Scegli(1)
+                            AllaLista(1, tipi)
                             frm.tlbZoom.PerformClick()
                             Assert.Equal({"C;Cliente", "F;Fornitore", "C;Cliente", "F;Fornitore"}, tipi)
                             Assert.Equal({"Anno|N|N| >= |2023||N", "Tipo conto|N|N| = |F||S"}, Filtri(frm))
